@@ -4,7 +4,7 @@ Imports System.Text
 Partial Public Class Form1
     Inherits System.Windows.Forms.Form
 
-    Private Sub Button30_Click(sender As Object, e As EventArgs)
+    Private Sub Button30_Click(sender As Object, e As EventArgs) Handles Button30.Click
         Form24.Show()
         If Form8.Visible = False Then
             Form8.Show()
@@ -113,7 +113,7 @@ Partial Public Class Form1
         End Try
     End Sub
 
-    Private Sub Button32_Click(sender As Object, e As EventArgs)
+    Private Sub Button32_Click(sender As Object, e As EventArgs) Handles Button32.Click
         ' Excelファイルのパス（必要に応じて変更）
         Dim filePath As String = System.IO.Path.GetFullPath(".\Data\PrintTemp\時間割印刷.xlsx")
 
@@ -131,7 +131,7 @@ Partial Public Class Form1
     ''' Backup01 is copied over Backup02 before the new save, keeping one older generation. Both
     ''' branches need Backup01 to exist; without it nothing is rotated.
     ''' </summary>
-    Private Sub Button31_Click(sender As Object, e As EventArgs)
+    Private Sub Button31_Click(sender As Object, e As EventArgs) Handles Button31.Click
         Dim filepath As String = System.IO.Path.GetFullPath(".\Data\PrintTemp\PrintdataBackup01.txt")
         Dim filepath1 As String = System.IO.Path.GetFullPath(".\Data\PrintTemp\PrintdataBackup02.txt")
         If System.IO.File.Exists(filepath1) And System.IO.File.Exists(filepath) Then
@@ -211,12 +211,12 @@ Partial Public Class Form1
 
     End Sub
 
-    Private Sub Button33_Click(sender As Object, e As EventArgs)
+    Private Sub Button33_Click(sender As Object, e As EventArgs) Handles Button33.Click
         自動保存()
         Me.Close()
     End Sub
 
-    Private Sub Button34_Click(sender As Object, e As EventArgs)
+    Private Sub Button34_Click(sender As Object, e As EventArgs) Handles Button34.Click
         If Form4.Visible Then
             Form4.Close()
         End If
@@ -231,7 +231,7 @@ Partial Public Class Form1
 
     End Sub
 
-    Private Sub Button37_Click(sender As Object, e As EventArgs)
+    Private Sub Button37_Click(sender As Object, e As EventArgs) Handles Button37.Click
         '時間割部分を丸ごと複写
 
         Dim rowstart As Integer = 25
@@ -252,7 +252,7 @@ Partial Public Class Form1
         DataGridView1.ClearSelection()
     End Sub
 
-    Private Sub Button38_Click(sender As Object, e As EventArgs)
+    Private Sub Button38_Click(sender As Object, e As EventArgs) Handles Button38.Click
         ' Excelファイルのパス（必要に応じて変更）
         Dim filePath As String = System.IO.Path.GetFullPath(".\時間割手動自動作成913.xlsm")
 
@@ -268,7 +268,7 @@ Partial Public Class Form1
 
     End Sub
 
-    Private Sub Button39_Click(sender As Object, e As EventArgs)
+    Private Sub Button39_Click(sender As Object, e As EventArgs) Handles Button39.Click
         Try
             If Clipboard.ContainsText() Then
 
@@ -334,7 +334,7 @@ Partial Public Class Form1
     End Sub
 
 
-    Private Sub Button35_Click(sender As Object, e As EventArgs)
+    Private Sub Button35_Click(sender As Object, e As EventArgs) Handles Button35.Click
         'チェックボタン　色とデータ入力
         If Form4.Visible Then
             Form4.Close()
@@ -491,7 +491,7 @@ Partial Public Class Form1
 
     End Sub
 
-    Private Sub Button36_Click(sender As Object, e As EventArgs)
+    Private Sub Button36_Click(sender As Object, e As EventArgs) Handles Button36.Click
 
         If Form4.Visible Then
             Form4.Close()
@@ -727,7 +727,7 @@ Partial Public Class Form1
 
     End Sub
 
-    Private Sub Button40_Click(sender As Object, e As EventArgs)
+    Private Sub Button40_Click(sender As Object, e As EventArgs) Handles Button40.Click
         ' TextBox2 must hold an integer from 1 to num.
         If Integer.Parse(TextBox2.Text) > num Or Integer.Parse(TextBox2.Text) < 1 Then
             MessageBox.Show("入力値は1以上、" & num & "以下にしてください。")

@@ -459,7 +459,7 @@ Partial Public Class Form1
 
     End Sub
 
-    Private Sub TextBox2_KeyPress(sender As Object, e As KeyPressEventArgs)
+    Private Sub TextBox2_KeyPress(sender As Object, e As KeyPressEventArgs) Handles TextBox2.KeyPress
         If e.KeyChar < "0"c OrElse
             "9"c < e.KeyChar AndAlso
             e.KeyChar <> ControlChars.Back Then

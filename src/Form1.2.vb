@@ -226,6 +226,21 @@ Partial Public Class Form1
                 teachername(v4) = "×"
             Next
 
+            num = Form3.num  '教員数
+
+            For v5 = 1 To 20  '集計する教科
+                kyouka(v5) = Form3.Controls("TextBox" + (23 + v5).ToString).Text
+            Next
+
+            For v6 = 1 To 6  '一日に重複してよい固定教科
+                bcontd(v6) = Form3.Controls("TextBox" + (171 + v6).ToString).Text
+            Next
+
+            For v7 = 1 To 12  '変換前の教科と変換後の教科
+                subjectorigin(v7) = Form3.Controls("TextBox" + (177 + v7).ToString).Text
+                subjectchange(v7) = Form3.Controls("TextBox" + (189 + v7).ToString).Text
+            Next
+
             Form3.TopMost = False   '名前呼込確認
 
         Else   '名前呼込失敗
@@ -248,7 +263,7 @@ Partial Public Class Form1
 
     End Sub
 
-    Private Sub DataGridView1_CellMouseDown(sender As Object, e As DataGridViewCellMouseEventArgs)
+    Private Sub DataGridView1_CellMouseDown(sender As Object, e As DataGridViewCellMouseEventArgs) Handles DataGridView1.CellMouseDown
 
         co1 = e.ColumnIndex    '始めに選択したceLLの列数
         ro1 = e.RowIndex   '始めに選択したceLLの行数
@@ -260,7 +275,7 @@ Partial Public Class Form1
 
     End Sub
 
-    Private Sub DataGridView1_CellMouseUp(sender As Object, e As DataGridViewCellMouseEventArgs)
+    Private Sub DataGridView1_CellMouseUp(sender As Object, e As DataGridViewCellMouseEventArgs) Handles DataGridView1.CellMouseUp
 
         co2 = e.ColumnIndex   '最終的に選択されたceLLの列数
         ro2 = e.RowIndex   '最終的に選択されたceLLの行数
@@ -318,7 +333,7 @@ Partial Public Class Form1
     ''' The snapshot is taken first so Button26 can restore the previous subjects and colours of
     ''' this rectangle. A later copy replaces only the cells it covers in temp1/temp2.
     ''' </summary>
-    Private Sub Button1_Click(sender As Object, e As EventArgs)
+    Private Sub Button1_Click(sender As Object, e As EventArgs) Handles Button1.Click
         Dim 行1, 行2, 列1, 列2 As Integer
 
         For 行1 = ro1 To ro2  '行
@@ -365,7 +380,7 @@ Partial Public Class Form1
 
     End Sub
 
-    Private Sub Button3_Click(sender As Object, e As EventArgs)
+    Private Sub Button3_Click(sender As Object, e As EventArgs) Handles Button3.Click
 
         Dim 行1, 列1 As Integer
 
@@ -385,7 +400,7 @@ Partial Public Class Form1
 
     End Sub
 
-    Private Sub Button4_Click(sender As Object, e As EventArgs)
+    Private Sub Button4_Click(sender As Object, e As EventArgs) Handles Button4.Click
 
         Dim 行1, 列1 As Integer
 
@@ -403,7 +418,7 @@ Partial Public Class Form1
 
     End Sub
 
-    Private Sub Button2_Click_1(sender As Object, e As EventArgs)
+    Private Sub Button2_Click_1(sender As Object, e As EventArgs) Handles Button2.Click
         Form2.Show()  '初めに名前入力するフォームを開く。（それ以外は必要に応じに開かせる）
         Form2.WindowState = FormWindowState.Normal
         Form2.TopMost = True　'最前面にする
@@ -411,13 +426,13 @@ Partial Public Class Form1
         Form2.Left = 0  '左を0
     End Sub
 
-    Private Sub Button5_Click(sender As Object, e As EventArgs)
+    Private Sub Button5_Click(sender As Object, e As EventArgs) Handles Button5.Click
         Form2.Show()   '参考データグリッド表示
         Form2.TopMost = True
         Me.TopMost = False   '背後ボタン目的で一時的に無効化
     End Sub
 
-    Private Sub Button6_Click(sender As Object, e As EventArgs)
+    Private Sub Button6_Click(sender As Object, e As EventArgs) Handles Button6.Click
         '現在の日時を取得する
         Dim nowDate As String = Now.ToString("yyyy/MM/dd HH:mm:ss")
 
@@ -572,7 +587,7 @@ Partial Public Class Form1
 
     End Sub
 
-    Private Sub Button7_Click(sender As Object, e As EventArgs)
+    Private Sub Button7_Click(sender As Object, e As EventArgs) Handles Button7.Click
         ' StreamReaderオブジェクトの作成
         Dim 呼込Data As System.IO.StreamReader = Nothing
 
@@ -786,7 +801,7 @@ Partial Public Class Form1
 
     End Sub
 
-    Private Sub Button8_Click(sender As Object, e As EventArgs)
+    Private Sub Button8_Click(sender As Object, e As EventArgs) Handles Button8.Click
         Dim cy, cx As Integer  'データグリッドのセル指定変数 cy:行 cx:列
         Dim np12, np13 As Integer
 

@@ -90,7 +90,7 @@ Partial Public Class Form1
         cellcolor(ii, j) = cc
 
     End Sub
-    Private Sub Button9_Click(sender As Object, e As EventArgs)
+    Private Sub Button9_Click(sender As Object, e As EventArgs) Handles Button9.Click
         InputSurvey()
     End Sub
     ''' <summary>
@@ -217,7 +217,7 @@ Partial Public Class Form1
 
     End Sub
 
-    Private Sub Button10_Click(sender As Object, e As EventArgs)
+    Private Sub Button10_Click(sender As Object, e As EventArgs) Handles Button10.Click
         If Form4.Visible = True Then
             Form4.Close()
         End If
@@ -325,7 +325,7 @@ Partial Public Class Form1
             Next
         Next
     End Sub
-    Private Sub Button11_Click(sender As Object, e As EventArgs)
+    Private Sub Button11_Click(sender As Object, e As EventArgs) Handles Button11.Click
         CVStext()
     End Sub
     ''' <summary>
@@ -367,7 +367,7 @@ Partial Public Class Form1
     End Sub
 
 
-    Private Sub Button14_Click(sender As Object, e As EventArgs)
+    Private Sub Button14_Click(sender As Object, e As EventArgs) Handles Button14.Click
         ' Setting TopMost True then False brings the window to the front without keeping it above
         ' other windows. The other show handlers repeat this pattern.
         Form4.Show()
@@ -376,7 +376,7 @@ Partial Public Class Form1
         Form4.TopMost = False
     End Sub
 
-    Private Sub Button15_Click(sender As Object, e As EventArgs)
+    Private Sub Button15_Click(sender As Object, e As EventArgs) Handles Button15.Click
         ' A hidden Form3 opens centred. A shown one is restored and moved to the top left corner.
         If Form3.Visible = False Then
             Form3.StartPosition = FormStartPosition.CenterScreen
@@ -392,7 +392,7 @@ Partial Public Class Form1
             '←フォームが最小化されていた場合元々大きさに戻る
         End If
     End Sub
-    Private Sub Button16_Click(sender As Object, e As EventArgs)
+    Private Sub Button16_Click(sender As Object, e As EventArgs) Handles Button16.Click
         If Form7.Visible = False Then
             Form7.Show()
             Form7.TopMost = True
@@ -406,21 +406,21 @@ Partial Public Class Form1
         Form7.TopMost = False
     End Sub
 
-    Private Sub Button17_Click(sender As Object, e As EventArgs)
+    Private Sub Button17_Click(sender As Object, e As EventArgs) Handles Button17.Click
         Form8.Show()
         Form8.TopMost = True
         Form8.WindowState = FormWindowState.Normal
         Form8.TopMost = False
     End Sub
 
-    Private Sub Button18_Click(sender As Object, e As EventArgs)
+    Private Sub Button18_Click(sender As Object, e As EventArgs) Handles Button18.Click
         Form5.Show()
         Form5.TopMost = True
         Form5.WindowState = FormWindowState.Normal
         Form5.TopMost = False
     End Sub
 
-    Private Sub Button19_Click(sender As Object, e As EventArgs)
+    Private Sub Button19_Click(sender As Object, e As EventArgs) Handles Button19.Click
         Form6.Show()
         Form6.TopMost = True
         Form6.WindowState = FormWindowState.Normal
@@ -533,7 +533,7 @@ Partial Public Class Form1
         End If
     End Sub
 
-    Private Sub Button20_Click(sender As Object, e As EventArgs)
+    Private Sub Button20_Click(sender As Object, e As EventArgs) Handles Button20.Click
         InputSurvey()
         FirstProcess()
         入力処理()
@@ -569,7 +569,7 @@ Partial Public Class Form1
         Form12.WindowState = FormWindowState.Minimized
         Form12.TopMost = False
     End Sub
-    Private Sub DataGridView1_CellMouseMove(sender As Object, e As DataGridViewCellMouseEventArgs)
+    Private Sub DataGridView1_CellMouseMove(sender As Object, e As DataGridViewCellMouseEventArgs) Handles DataGridView1.CellMouseMove
         If Form3.yobiok = True Then
             Form3.WindowState = FormWindowState.Minimized
             Form3.TopMost = False
@@ -604,25 +604,25 @@ Partial Public Class Form1
         DataGridView1.ClearSelection()
     End Sub
 
-    Private Sub Button12_Click(sender As Object, e As EventArgs)
+    Private Sub Button12_Click(sender As Object, e As EventArgs) Handles Button12.Click
         Form10.Show()
         Form10.TopMost = True
         Form10.WindowState = FormWindowState.Normal
         Form10.TopMost = False
     End Sub
-    Private Sub Button13_Click(sender As Object, e As EventArgs)
+    Private Sub Button13_Click(sender As Object, e As EventArgs) Handles Button13.Click
         Form11.Show()
         Form11.TopMost = True
         Form11.WindowState = FormWindowState.Normal
         Form11.TopMost = False
     End Sub
-    Private Sub Button21_Click(sender As Object, e As EventArgs)
+    Private Sub Button21_Click(sender As Object, e As EventArgs) Handles Button21.Click
         Form12.Show()
         Form12.TopMost = True
         Form12.WindowState = FormWindowState.Normal
         Form12.TopMost = False
     End Sub
-    Private Sub Button22_Click(sender As Object, e As EventArgs)
+    Private Sub Button22_Click(sender As Object, e As EventArgs) Handles Button22.Click
         Form9.Show()
         Form9.TopMost = True
         Form9.WindowState = FormWindowState.Normal
@@ -630,7 +630,7 @@ Partial Public Class Form1
     End Sub
 
 
-    Private Sub Button23_Click(sender As Object, e As EventArgs)
+    Private Sub Button23_Click(sender As Object, e As EventArgs) Handles Button23.Click
         InputSurvey()
         入力処理()
         重複確認Form1()

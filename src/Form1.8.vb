@@ -444,7 +444,7 @@ Partial Public Class Form1
 
         Next
     End Sub
-    Private Sub Button25_Click(sender As Object, e As EventArgs)
+    Private Sub Button25_Click(sender As Object, e As EventArgs) Handles Button25.Click
         ' If the window is already open, it is closed first, then shown and raised.
         If Form16.Visible = True Then
             Form16.Close()

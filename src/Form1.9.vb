@@ -894,7 +894,7 @@ dde:
 
     End Sub
 
-    Private Sub Button27_Click(sender As Object, e As EventArgs)
+    Private Sub Button27_Click(sender As Object, e As EventArgs) Handles Button27.Click
 
         Me.WindowState = FormWindowState.Minimized
 
@@ -927,7 +927,7 @@ dde:
         Form6.Close()
     End Sub
 
-    Private Sub Button29_Click(sender As Object, e As EventArgs)
+    Private Sub Button29_Click(sender As Object, e As EventArgs) Handles Button29.Click
 
         再計算処理()
 
@@ -999,7 +999,7 @@ dde:
         Next
     End Sub
 
-    Private Sub Button24_Click(sender As Object, e As EventArgs)
+    Private Sub Button24_Click(sender As Object, e As EventArgs) Handles Button24.Click
         VB変換用()
     End Sub
 
@@ -1019,7 +1019,7 @@ dde:
 
     End Sub
 
-    Private Sub CheckBox2_CheckedChanged(sender As Object, e As EventArgs)
+    Private Sub CheckBox2_CheckedChanged(sender As Object, e As EventArgs) Handles CheckBox2.CheckedChanged
         ' Unchecking calls nothing here, so any highlighting already shown stays.
         If CheckBox2.Checked = True Then
             重複確認Form1()
@@ -1028,7 +1028,7 @@ dde:
     End Sub
 
 
-    Private Sub Button26_Click(sender As Object, e As EventArgs)
+    Private Sub Button26_Click(sender As Object, e As EventArgs) Handles Button26.Click
         ' tempok gates the undo. It is cleared after one restore, so a second click does nothing.
         If tempok = True Then
             ' ro1..ro2 and co1..co2 are DataGridView indices. Grid cell (row 3, column 5) maps to
@@ -1060,7 +1060,7 @@ dde:
 
     End Sub
 
-    Private Sub Button28_Click(sender As Object, e As EventArgs)
+    Private Sub Button28_Click(sender As Object, e As EventArgs) Handles Button28.Click
         Form23.Show()
         ' Show alone does not restore a minimized window, so the state is reset before
         ' BringToFront.

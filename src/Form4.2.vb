@@ -2,210 +2,210 @@ Partial Public Class Form4
     Inherits Form
 
     '---ボタン押すと各教科の先生が入る
-    Private Sub Button53_Click(sender As Object, e As EventArgs)
+    Private Sub Button53_Click(sender As Object, e As EventArgs) Handles Button53.Click
         ' Puts the teacher name shown on the button into TextBox15, then runs Copywork.
         TextBox15.Text = Button53.Text
         Copywork()
     End Sub
-    Private Sub Button54_Click(sender As Object, e As EventArgs)
+    Private Sub Button54_Click(sender As Object, e As EventArgs) Handles Button54.Click
         TextBox15.Text = Button54.Text
         Copywork()
     End Sub
-    Private Sub Button55_Click(sender As Object, e As EventArgs)
+    Private Sub Button55_Click(sender As Object, e As EventArgs) Handles Button55.Click
         TextBox15.Text = Button55.Text
         Copywork()
     End Sub
-    Private Sub Button56_Click(sender As Object, e As EventArgs)
+    Private Sub Button56_Click(sender As Object, e As EventArgs) Handles Button56.Click
         TextBox15.Text = Button56.Text
         Copywork()
     End Sub
-    Private Sub Button57_Click(sender As Object, e As EventArgs)
+    Private Sub Button57_Click(sender As Object, e As EventArgs) Handles Button57.Click
         TextBox15.Text = Button57.Text
         Copywork()
     End Sub
-    Private Sub Button58_Click(sender As Object, e As EventArgs)
+    Private Sub Button58_Click(sender As Object, e As EventArgs) Handles Button58.Click
         TextBox15.Text = Button58.Text
         Copywork()
     End Sub
-    Private Sub Button59_Click(sender As Object, e As EventArgs)
+    Private Sub Button59_Click(sender As Object, e As EventArgs) Handles Button59.Click
         TextBox15.Text = Button59.Text
         Copywork()
     End Sub
-    Private Sub Button60_Click(sender As Object, e As EventArgs)
+    Private Sub Button60_Click(sender As Object, e As EventArgs) Handles Button60.Click
         TextBox15.Text = Button60.Text
         Copywork()
     End Sub
-    Private Sub Button61_Click(sender As Object, e As EventArgs)
+    Private Sub Button61_Click(sender As Object, e As EventArgs) Handles Button61.Click
         TextBox15.Text = Button61.Text
         Copywork()
     End Sub
-    Private Sub Button62_Click(sender As Object, e As EventArgs)
+    Private Sub Button62_Click(sender As Object, e As EventArgs) Handles Button62.Click
         TextBox15.Text = Button62.Text
         Copywork()
     End Sub
-    Private Sub Button63_Click(sender As Object, e As EventArgs)
+    Private Sub Button63_Click(sender As Object, e As EventArgs) Handles Button63.Click
         TextBox15.Text = Button63.Text
         Copywork()
     End Sub
-    Private Sub Button64_Click(sender As Object, e As EventArgs)
+    Private Sub Button64_Click(sender As Object, e As EventArgs) Handles Button64.Click
         TextBox15.Text = Button64.Text
         Copywork()
     End Sub
-    Private Sub Button65_Click(sender As Object, e As EventArgs)
+    Private Sub Button65_Click(sender As Object, e As EventArgs) Handles Button65.Click
         TextBox15.Text = Button65.Text
         Copywork()
     End Sub
-    Private Sub Button66_Click(sender As Object, e As EventArgs)
+    Private Sub Button66_Click(sender As Object, e As EventArgs) Handles Button66.Click
         TextBox15.Text = Button66.Text
         Copywork()
     End Sub
-    Private Sub Button67_Click(sender As Object, e As EventArgs)
+    Private Sub Button67_Click(sender As Object, e As EventArgs) Handles Button67.Click
         TextBox15.Text = Button67.Text
         Copywork()
     End Sub
-    Private Sub Button68_Click(sender As Object, e As EventArgs)
+    Private Sub Button68_Click(sender As Object, e As EventArgs) Handles Button68.Click
         TextBox15.Text = Button68.Text
         Copywork()
     End Sub
-    Private Sub Button69_Click(sender As Object, e As EventArgs)
+    Private Sub Button69_Click(sender As Object, e As EventArgs) Handles Button69.Click
         TextBox15.Text = Button69.Text
         Copywork()
     End Sub
-    Private Sub Button70_Click(sender As Object, e As EventArgs)
+    Private Sub Button70_Click(sender As Object, e As EventArgs) Handles Button70.Click
         TextBox15.Text = Button70.Text
         Copywork()
     End Sub
-    Private Sub Button71_Click(sender As Object, e As EventArgs)
+    Private Sub Button71_Click(sender As Object, e As EventArgs) Handles Button71.Click
         TextBox15.Text = Button71.Text
         Copywork()
     End Sub
-    Private Sub Button72_Click(sender As Object, e As EventArgs)
+    Private Sub Button72_Click(sender As Object, e As EventArgs) Handles Button72.Click
         TextBox15.Text = Button72.Text
         Copywork()
     End Sub
-    Private Sub Button73_Click(sender As Object, e As EventArgs)
+    Private Sub Button73_Click(sender As Object, e As EventArgs) Handles Button73.Click
         TextBox15.Text = Button73.Text
         Copywork()
     End Sub
-    Private Sub Button74_Click(sender As Object, e As EventArgs)
+    Private Sub Button74_Click(sender As Object, e As EventArgs) Handles Button74.Click
         TextBox15.Text = Button74.Text
         Copywork()
     End Sub
-    Private Sub Button75_Click(sender As Object, e As EventArgs)
+    Private Sub Button75_Click(sender As Object, e As EventArgs) Handles Button75.Click
         TextBox15.Text = Button75.Text
         Copywork()
     End Sub
-    Private Sub Button76_Click(sender As Object, e As EventArgs)
+    Private Sub Button76_Click(sender As Object, e As EventArgs) Handles Button76.Click
         TextBox15.Text = Button76.Text
         Copywork()
     End Sub
-    Private Sub Button77_Click(sender As Object, e As EventArgs)
+    Private Sub Button77_Click(sender As Object, e As EventArgs) Handles Button77.Click
         TextBox15.Text = Button77.Text
         Copywork()
     End Sub
-    Private Sub Button78_Click(sender As Object, e As EventArgs)
+    Private Sub Button78_Click(sender As Object, e As EventArgs) Handles Button78.Click
         TextBox15.Text = Button78.Text
         Copywork()
     End Sub
-    Private Sub Button79_Click(sender As Object, e As EventArgs)
+    Private Sub Button79_Click(sender As Object, e As EventArgs) Handles Button79.Click
         TextBox15.Text = Button79.Text
         Copywork()
     End Sub
-    Private Sub Button80_Click(sender As Object, e As EventArgs)
+    Private Sub Button80_Click(sender As Object, e As EventArgs) Handles Button80.Click
         TextBox15.Text = Button80.Text
         Copywork()
     End Sub
-    Private Sub Button81_Click(sender As Object, e As EventArgs)
+    Private Sub Button81_Click(sender As Object, e As EventArgs) Handles Button81.Click
         TextBox15.Text = Button81.Text
         Copywork()
     End Sub
-    Private Sub Button82_Click(sender As Object, e As EventArgs)
+    Private Sub Button82_Click(sender As Object, e As EventArgs) Handles Button82.Click
         TextBox15.Text = Button82.Text
         Copywork()
     End Sub
-    Private Sub Button83_Click(sender As Object, e As EventArgs)
+    Private Sub Button83_Click(sender As Object, e As EventArgs) Handles Button83.Click
         TextBox15.Text = Button83.Text
         Copywork()
     End Sub
-    Private Sub Button84_Click(sender As Object, e As EventArgs)
+    Private Sub Button84_Click(sender As Object, e As EventArgs) Handles Button84.Click
         TextBox15.Text = Button84.Text
         Copywork()
     End Sub
-    Private Sub Button85_Click(sender As Object, e As EventArgs)
+    Private Sub Button85_Click(sender As Object, e As EventArgs) Handles Button85.Click
         TextBox15.Text = Button85.Text
         Copywork()
     End Sub
-    Private Sub Button86_Click(sender As Object, e As EventArgs)
+    Private Sub Button86_Click(sender As Object, e As EventArgs) Handles Button86.Click
         TextBox15.Text = Button86.Text
         Copywork()
     End Sub
-    Private Sub Button87_Click(sender As Object, e As EventArgs)
+    Private Sub Button87_Click(sender As Object, e As EventArgs) Handles Button87.Click
         TextBox15.Text = Button87.Text
         Copywork()
     End Sub
-    Private Sub Button88_Click(sender As Object, e As EventArgs)
+    Private Sub Button88_Click(sender As Object, e As EventArgs) Handles Button88.Click
         TextBox15.Text = Button88.Text
         Copywork()
     End Sub
-    Private Sub Button89_Click(sender As Object, e As EventArgs)
+    Private Sub Button89_Click(sender As Object, e As EventArgs) Handles Button89.Click
         TextBox15.Text = Button89.Text
         Copywork()
     End Sub
-    Private Sub Button90_Click(sender As Object, e As EventArgs)
+    Private Sub Button90_Click(sender As Object, e As EventArgs) Handles Button90.Click
         TextBox15.Text = Button90.Text
         Copywork()
     End Sub
-    Private Sub Button91_Click(sender As Object, e As EventArgs)
+    Private Sub Button91_Click(sender As Object, e As EventArgs) Handles Button91.Click
         TextBox15.Text = Button91.Text
         Copywork()
     End Sub
-    Private Sub Button92_Click(sender As Object, e As EventArgs)
+    Private Sub Button92_Click(sender As Object, e As EventArgs) Handles Button92.Click
         TextBox15.Text = Button92.Text
         Copywork()
     End Sub
-    Private Sub Button93_Click(sender As Object, e As EventArgs)
+    Private Sub Button93_Click(sender As Object, e As EventArgs) Handles Button93.Click
         TextBox15.Text = Button93.Text
         Copywork()
     End Sub
-    Private Sub Button94_Click(sender As Object, e As EventArgs)
+    Private Sub Button94_Click(sender As Object, e As EventArgs) Handles Button94.Click
         TextBox15.Text = Button94.Text
         Copywork()
     End Sub
-    Private Sub Button95_Click(sender As Object, e As EventArgs)
+    Private Sub Button95_Click(sender As Object, e As EventArgs) Handles Button95.Click
         TextBox15.Text = Button95.Text
         Copywork()
     End Sub
-    Private Sub Button96_Click(sender As Object, e As EventArgs)
+    Private Sub Button96_Click(sender As Object, e As EventArgs) Handles Button96.Click
         TextBox15.Text = Button96.Text
         Copywork()
     End Sub
-    Private Sub Button97_Click(sender As Object, e As EventArgs)
+    Private Sub Button97_Click(sender As Object, e As EventArgs) Handles Button97.Click
         ' Buttons 97–110 take the name from TextBox1–TextBox14, so these names can be typed rather
         ' than fixed on a button.
         TextBox15.Text = TextBox1.Text
         Copywork()
     End Sub
-    Private Sub Button98_Click(sender As Object, e As EventArgs)
+    Private Sub Button98_Click(sender As Object, e As EventArgs) Handles Button98.Click
         TextBox15.Text = TextBox2.Text
         Copywork()
     End Sub
-    Private Sub Button99_Click(sender As Object, e As EventArgs)
+    Private Sub Button99_Click(sender As Object, e As EventArgs) Handles Button99.Click
         TextBox15.Text = TextBox3.Text
         Copywork()
     End Sub
-    Private Sub Button100_Click(sender As Object, e As EventArgs)
+    Private Sub Button100_Click(sender As Object, e As EventArgs) Handles Button100.Click
         TextBox15.Text = TextBox4.Text
         Copywork()
     End Sub
-    Private Sub Button101_Click(sender As Object, e As EventArgs)
+    Private Sub Button101_Click(sender As Object, e As EventArgs) Handles Button101.Click
         TextBox15.Text = TextBox5.Text
         Copywork()
     End Sub
-    Private Sub Button102_Click(sender As Object, e As EventArgs)
+    Private Sub Button102_Click(sender As Object, e As EventArgs) Handles Button102.Click
         TextBox15.Text = TextBox6.Text
         Copywork()
     End Sub
-    Private Sub Button103_Click(sender As Object, e As EventArgs)
+    Private Sub Button103_Click(sender As Object, e As EventArgs) Handles Button103.Click
         TextBox15.Text = TextBox7.Text
         Copywork()
     End Sub

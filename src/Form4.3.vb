@@ -4,6 +4,11 @@ Partial Public Class Form4
     Friend WithEvents DataGridView1 As DataGridView
 
     Public yobiok As Boolean
+    Private dataTable = New DataTable
+    Private co1, ro1, co2, ro2 As Integer
+    Private gtop, gleft, cellkosu As Integer
+    Private tco, tro As Integer
+    Private tempcopy(42, 30) As Object
 
     Private Sub Button116_Click(sender As Object, e As EventArgs) Handles Button116.Click
 

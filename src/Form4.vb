@@ -113,7 +113,7 @@ Partial Public Class Form4
         DataGridView1.Columns(1).ReadOnly = True
     End Sub
 
-    Private Sub Form4_Load(sender As Object, e As EventArgs)
+    Private Sub Form4_Load(sender As Object, e As EventArgs) Handles MyBase.Load
         '非表示の長方形を非表示
         GroupBox1.Hide()
         '表示されていない時パネーを表示
@@ -184,7 +184,7 @@ Partial Public Class Form4
 
     End Sub
     '矩形選択する際おす
-    Private Sub DataGridView1_CellMouseDown(sender As Object, e As DataGridViewCellMouseEventArgs)
+    Private Sub DataGridView1_CellMouseDown(sender As Object, e As DataGridViewCellMouseEventArgs) Handles DataGridView1.CellMouseDown
         '列番号
         co1 = e.ColumnIndex
         '行番号
@@ -225,7 +225,7 @@ Partial Public Class Form4
     ''' The GroupBox is placed at the position computed on mouse-down. It is hidden again, and the
     ''' selection cleared, when either corner lies in column 0 or 1 or in row 0 or 1.
     ''' </summary>
-    Private Sub DataGridView1_CellMouseUp(sender As Object, e As DataGridViewCellMouseEventArgs)
+    Private Sub DataGridView1_CellMouseUp(sender As Object, e As DataGridViewCellMouseEventArgs) Handles DataGridView1.CellMouseUp
         co2 = e.ColumnIndex
         ro2 = e.RowIndex
         ' cellkosu holds the number of selected cells.
@@ -283,264 +283,264 @@ Partial Public Class Form4
     ''' Each of Button1 to Button52 puts its own caption into TextBox15 and then fills the dragged
     ''' rectangle with it.
     ''' </summary>
-    Private Sub Button1_Click(sender As Object, e As EventArgs)
+    Private Sub Button1_Click(sender As Object, e As EventArgs) Handles Button1.Click
 
 
         TextBox15.Text = Button1.Text
         Copywork()
     End Sub
 
-    Private Sub Button2_Click(sender As Object, e As EventArgs)
+    Private Sub Button2_Click(sender As Object, e As EventArgs) Handles Button2.Click
         TextBox15.Text = Button2.Text
         Copywork()
     End Sub
 
-    Private Sub Button3_Click(sender As Object, e As EventArgs)
+    Private Sub Button3_Click(sender As Object, e As EventArgs) Handles Button3.Click
         TextBox15.Text = Button3.Text
         Copywork()
     End Sub
 
-    Private Sub Button4_Click(sender As Object, e As EventArgs)
+    Private Sub Button4_Click(sender As Object, e As EventArgs) Handles Button4.Click
         TextBox15.Text = Button4.Text
         Copywork()
     End Sub
 
-    Private Sub Button5_Click(sender As Object, e As EventArgs)
+    Private Sub Button5_Click(sender As Object, e As EventArgs) Handles Button5.Click
         TextBox15.Text = Button5.Text
         Copywork()
     End Sub
 
-    Private Sub Button6_Click(sender As Object, e As EventArgs)
+    Private Sub Button6_Click(sender As Object, e As EventArgs) Handles Button6.Click
         TextBox15.Text = Button6.Text
         Copywork()
     End Sub
 
-    Private Sub Button7_Click(sender As Object, e As EventArgs)
+    Private Sub Button7_Click(sender As Object, e As EventArgs) Handles Button7.Click
         TextBox15.Text = Button7.Text
         Copywork()
     End Sub
 
-    Private Sub Button8_Click(sender As Object, e As EventArgs)
+    Private Sub Button8_Click(sender As Object, e As EventArgs) Handles Button8.Click
         TextBox15.Text = Button8.Text
         Copywork()
     End Sub
 
-    Private Sub Button9_Click(sender As Object, e As EventArgs)
+    Private Sub Button9_Click(sender As Object, e As EventArgs) Handles Button9.Click
         TextBox15.Text = Button9.Text
         Copywork()
     End Sub
 
-    Private Sub Button10_Click(sender As Object, e As EventArgs)
+    Private Sub Button10_Click(sender As Object, e As EventArgs) Handles Button10.Click
         TextBox15.Text = Button10.Text
         Copywork()
     End Sub
 
-    Private Sub Button11_Click(sender As Object, e As EventArgs)
+    Private Sub Button11_Click(sender As Object, e As EventArgs) Handles Button11.Click
         TextBox15.Text = Button11.Text
         Copywork()
     End Sub
 
-    Private Sub Button12_Click(sender As Object, e As EventArgs)
+    Private Sub Button12_Click(sender As Object, e As EventArgs) Handles Button12.Click
         TextBox15.Text = Button12.Text
         Copywork()
     End Sub
 
-    Private Sub Button13_Click(sender As Object, e As EventArgs)
+    Private Sub Button13_Click(sender As Object, e As EventArgs) Handles Button13.Click
         TextBox15.Text = Button13.Text
         Copywork()
     End Sub
 
-    Private Sub Button14_Click(sender As Object, e As EventArgs)
+    Private Sub Button14_Click(sender As Object, e As EventArgs) Handles Button14.Click
         TextBox15.Text = Button14.Text
         Copywork()
     End Sub
 
-    Private Sub Button15_Click(sender As Object, e As EventArgs)
+    Private Sub Button15_Click(sender As Object, e As EventArgs) Handles Button15.Click
         TextBox15.Text = Button15.Text
         Copywork()
     End Sub
 
-    Private Sub Button16_Click(sender As Object, e As EventArgs)
+    Private Sub Button16_Click(sender As Object, e As EventArgs) Handles Button16.Click
         TextBox15.Text = Button16.Text
         Copywork()
     End Sub
 
-    Private Sub Button17_Click(sender As Object, e As EventArgs)
+    Private Sub Button17_Click(sender As Object, e As EventArgs) Handles Button17.Click
         TextBox15.Text = Button17.Text
         Copywork()
     End Sub
 
-    Private Sub Button18_Click(sender As Object, e As EventArgs)
+    Private Sub Button18_Click(sender As Object, e As EventArgs) Handles Button18.Click
         TextBox15.Text = Button18.Text
         Copywork()
     End Sub
 
-    Private Sub Button19_Click(sender As Object, e As EventArgs)
+    Private Sub Button19_Click(sender As Object, e As EventArgs) Handles Button19.Click
         TextBox15.Text = Button19.Text
         Copywork()
     End Sub
 
-    Private Sub Button20_Click(sender As Object, e As EventArgs)
+    Private Sub Button20_Click(sender As Object, e As EventArgs) Handles Button20.Click
         TextBox15.Text = Button20.Text
         Copywork()
     End Sub
 
-    Private Sub Button21_Click(sender As Object, e As EventArgs)
+    Private Sub Button21_Click(sender As Object, e As EventArgs) Handles Button21.Click
         TextBox15.Text = Button21.Text
         Copywork()
     End Sub
 
-    Private Sub Button22_Click(sender As Object, e As EventArgs)
+    Private Sub Button22_Click(sender As Object, e As EventArgs) Handles Button22.Click
         TextBox15.Text = Button22.Text
         Copywork()
     End Sub
 
-    Private Sub Button23_Click(sender As Object, e As EventArgs)
+    Private Sub Button23_Click(sender As Object, e As EventArgs) Handles Button23.Click
         TextBox15.Text = Button23.Text
         Copywork()
     End Sub
 
-    Private Sub Button24_Click(sender As Object, e As EventArgs)
+    Private Sub Button24_Click(sender As Object, e As EventArgs) Handles Button24.Click
         TextBox15.Text = Button24.Text
         Copywork()
     End Sub
 
-    Private Sub Button25_Click(sender As Object, e As EventArgs)
+    Private Sub Button25_Click(sender As Object, e As EventArgs) Handles Button25.Click
         TextBox15.Text = Button25.Text
         Copywork()
     End Sub
 
-    Private Sub Button26_Click(sender As Object, e As EventArgs)
+    Private Sub Button26_Click(sender As Object, e As EventArgs) Handles Button26.Click
         TextBox15.Text = Button26.Text
         Copywork()
     End Sub
 
-    Private Sub Button27_Click(sender As Object, e As EventArgs)
+    Private Sub Button27_Click(sender As Object, e As EventArgs) Handles Button27.Click
         TextBox15.Text = Button27.Text
         Copywork()
     End Sub
 
-    Private Sub Button28_Click(sender As Object, e As EventArgs)
+    Private Sub Button28_Click(sender As Object, e As EventArgs) Handles Button28.Click
         TextBox15.Text = Button28.Text
         Copywork()
     End Sub
 
-    Private Sub Button29_Click(sender As Object, e As EventArgs)
+    Private Sub Button29_Click(sender As Object, e As EventArgs) Handles Button29.Click
         TextBox15.Text = Button29.Text
         Copywork()
     End Sub
 
-    Private Sub Button30_Click(sender As Object, e As EventArgs)
+    Private Sub Button30_Click(sender As Object, e As EventArgs) Handles Button30.Click
         TextBox15.Text = Button30.Text
         Copywork()
     End Sub
 
-    Private Sub Button31_Click(sender As Object, e As EventArgs)
+    Private Sub Button31_Click(sender As Object, e As EventArgs) Handles Button31.Click
         TextBox15.Text = Button31.Text
         Copywork()
     End Sub
 
-    Private Sub Button32_Click(sender As Object, e As EventArgs)
+    Private Sub Button32_Click(sender As Object, e As EventArgs) Handles Button32.Click
         TextBox15.Text = Button32.Text
         Copywork()
     End Sub
 
-    Private Sub Button33_Click(sender As Object, e As EventArgs)
+    Private Sub Button33_Click(sender As Object, e As EventArgs) Handles Button33.Click
         TextBox15.Text = Button33.Text
         Copywork()
     End Sub
 
-    Private Sub Button34_Click(sender As Object, e As EventArgs)
+    Private Sub Button34_Click(sender As Object, e As EventArgs) Handles Button34.Click
         TextBox15.Text = Button34.Text
         Copywork()
     End Sub
 
-    Private Sub Button35_Click(sender As Object, e As EventArgs)
+    Private Sub Button35_Click(sender As Object, e As EventArgs) Handles Button35.Click
         TextBox15.Text = Button35.Text
         Copywork()
     End Sub
 
-    Private Sub Button36_Click(sender As Object, e As EventArgs)
+    Private Sub Button36_Click(sender As Object, e As EventArgs) Handles Button36.Click
         TextBox15.Text = Button36.Text
         Copywork()
     End Sub
 
-    Private Sub Button37_Click(sender As Object, e As EventArgs)
+    Private Sub Button37_Click(sender As Object, e As EventArgs) Handles Button37.Click
         TextBox15.Text = Button37.Text
         Copywork()
     End Sub
 
-    Private Sub Button38_Click(sender As Object, e As EventArgs)
+    Private Sub Button38_Click(sender As Object, e As EventArgs) Handles Button38.Click
         TextBox15.Text = Button38.Text
         Copywork()
     End Sub
 
-    Private Sub Button39_Click(sender As Object, e As EventArgs)
+    Private Sub Button39_Click(sender As Object, e As EventArgs) Handles Button39.Click
         TextBox15.Text = Button39.Text
         Copywork()
     End Sub
 
-    Private Sub Button40_Click(sender As Object, e As EventArgs)
+    Private Sub Button40_Click(sender As Object, e As EventArgs) Handles Button40.Click
         TextBox15.Text = Button40.Text
         Copywork()
     End Sub
 
-    Private Sub Button41_Click(sender As Object, e As EventArgs)
+    Private Sub Button41_Click(sender As Object, e As EventArgs) Handles Button41.Click
         TextBox15.Text = Button41.Text
         Copywork()
     End Sub
 
-    Private Sub Button42_Click(sender As Object, e As EventArgs)
+    Private Sub Button42_Click(sender As Object, e As EventArgs) Handles Button42.Click
         TextBox15.Text = Button42.Text
         Copywork()
     End Sub
 
-    Private Sub Button43_Click(sender As Object, e As EventArgs)
+    Private Sub Button43_Click(sender As Object, e As EventArgs) Handles Button43.Click
         TextBox15.Text = Button43.Text
         Copywork()
     End Sub
 
-    Private Sub Button44_Click(sender As Object, e As EventArgs)
+    Private Sub Button44_Click(sender As Object, e As EventArgs) Handles Button44.Click
         TextBox15.Text = Button44.Text
         Copywork()
     End Sub
 
-    Private Sub Button45_Click(sender As Object, e As EventArgs)
+    Private Sub Button45_Click(sender As Object, e As EventArgs) Handles Button45.Click
         TextBox15.Text = Button45.Text
         Copywork()
     End Sub
 
-    Private Sub Button46_Click(sender As Object, e As EventArgs)
+    Private Sub Button46_Click(sender As Object, e As EventArgs) Handles Button46.Click
         TextBox15.Text = Button46.Text
         Copywork()
     End Sub
 
-    Private Sub Button47_Click(sender As Object, e As EventArgs)
+    Private Sub Button47_Click(sender As Object, e As EventArgs) Handles Button47.Click
         TextBox15.Text = Button47.Text
         Copywork()
     End Sub
 
-    Private Sub Button48_Click(sender As Object, e As EventArgs)
+    Private Sub Button48_Click(sender As Object, e As EventArgs) Handles Button48.Click
         TextBox15.Text = Button48.Text
         Copywork()
     End Sub
 
-    Private Sub Button49_Click(sender As Object, e As EventArgs)
+    Private Sub Button49_Click(sender As Object, e As EventArgs) Handles Button49.Click
         TextBox15.Text = Button49.Text
         Copywork()
     End Sub
 
-    Private Sub Button50_Click(sender As Object, e As EventArgs)
+    Private Sub Button50_Click(sender As Object, e As EventArgs) Handles Button50.Click
         TextBox15.Text = Button50.Text
         Copywork()
     End Sub
 
-    Private Sub Button51_Click(sender As Object, e As EventArgs)
+    Private Sub Button51_Click(sender As Object, e As EventArgs) Handles Button51.Click
         TextBox15.Text = Button51.Text
         Copywork()
     End Sub
 
-    Private Sub Button52_Click(sender As Object, e As EventArgs)
+    Private Sub Button52_Click(sender As Object, e As EventArgs) Handles Button52.Click
         TextBox15.Text = Button52.Text
         Copywork()
     End Sub

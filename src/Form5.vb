@@ -107,7 +107,7 @@ Partial Public Class Form5
     ''' <summary>
     ''' Form3 must be shown and prepared before Initialization1 reads its text boxes.
     ''' </summary>
-    Private Sub Form4_Load(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub Form4_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
         If Form3.Visible = False Then Form3.Show()
         Form3.Gradewook2()
         GroupBox1.Hide()

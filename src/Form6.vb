@@ -115,7 +115,7 @@ Partial Public Class Form6
         DataGridView1.Columns(1).ReadOnly = True
     End Sub
 
-    Private Sub Form4_Load(sender As Object, e As EventArgs)
+    Private Sub Form4_Load(sender As Object, e As EventArgs) Handles MyBase.Load
         If Not Form3.Visible Then
             Form3.Show()
 

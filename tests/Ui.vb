@@ -1,0 +1,109 @@
+Imports System.IO
+Imports System.Reflection
+Imports System.Threading
+Imports System.Collections.Concurrent
+
+''' <summary>
+''' Runs each test body on one STA thread, where the program's default forms (My.Forms) live, and
+''' answers the message boxes and file dialogs that the program opens meanwhile: a queued
+''' DialogResult answers a message box (else its first button), a queued path fills a file dialog
+''' (else it is cancelled). Every message shown is kept in Messages.
+''' </summary>
+Public Module Ui
+    Private ReadOnly work As New BlockingCollection(Of Action)
+    Private uiThread As Thread
+    Public ReadOnly Messages As New List(Of String)
+    Public ReadOnly Answers As New Queue(Of Object)
+
+    Public Sub Run(body As Action)
+        SyncLock work
+            If uiThread Is Nothing Then
+                uiThread = New Thread(Sub()
+                                          For Each a As Action In work.GetConsumingEnumerable()
+                                              a()
+                                          Next
+                                      End Sub)
+                uiThread.SetApartmentState(ApartmentState.STA)
+                uiThread.IsBackground = True
+                uiThread.Start()
+            End If
+        End SyncLock
+        Dim err As Exception = Nothing
+        Dim done As New ManualResetEventSlim()
+        work.Add(Sub()
+                     Dim timer As New System.Windows.Forms.Timer With {.Interval = 30}
+                     AddHandler timer.Tick, AddressOf Answer
+                     timer.Start()
+                     Try
+                         body()
+                     Catch ex As Exception
+                         err = ex
+                     End Try
+                     timer.Dispose()
+                     done.Set()
+                 End Sub)
+        If Not done.Wait(TimeSpan.FromMinutes(3)) Then Throw New TimeoutException("the test hung")
+        If err IsNot Nothing Then Runtime.ExceptionServices.ExceptionDispatchInfo.Capture(err).Throw()
+    End Sub
+
+    ''' <summary>
+    ''' Disposes every default form, makes a fresh working folder with the program's Data layout,
+    ''' lets prepare write input files there, then shows Form1 as the program's start does.
+    ''' </summary>
+    Public Sub Start(Optional prepare As Action = Nothing)
+        For Each p As PropertyInfo In GetType(My.MyProject.MyForms).GetProperties()
+            If GetType(Form).IsAssignableFrom(p.PropertyType) Then p.SetValue(My.Forms, Nothing)
+        Next
+        Dim src As String = Path.GetFullPath(Path.Combine(AppDomain.CurrentDomain.BaseDirectory, "..", "..", "..", "..", "src"))
+        Dim folder As String = Path.Combine(Path.GetTempPath(), "jikanwari-" & Guid.NewGuid().ToString("N"))
+        Copy(Path.Combine(src, "Data"), Path.Combine(folder, "Data"))
+        Copy(Path.Combine(src, "Excel"), Path.Combine(folder, "Excel"))
+        Process.Start("ln", "-s Data " & Path.Combine(folder, "data")).WaitForExit()
+        Environment.CurrentDirectory = folder
+        Messages.Clear()
+        Answers.Clear()
+        If prepare IsNot Nothing Then prepare()
+        My.Forms.Form1.Show()
+    End Sub
+
+    Private Sub Copy(from As String, target As String)
+        Directory.CreateDirectory(target)
+        For Each d As String In Directory.GetDirectories(from)
+            Copy(d, Path.Combine(target, Path.GetFileName(d)))
+        Next
+        For Each f As String In Directory.GetFiles(from)
+            File.Copy(f, Path.Combine(target, Path.GetFileName(f)))
+        Next
+    End Sub
+
+    Private Function Field(o As Object, name As String) As Object
+        Dim t As Type = o.GetType()
+        Do Until t Is Nothing
+            Dim f As FieldInfo = t.GetField(name, BindingFlags.Instance Or BindingFlags.NonPublic Or BindingFlags.Public)
+            If f IsNot Nothing Then Return f.GetValue(o)
+            t = t.BaseType
+        Loop
+        Return Nothing
+    End Function
+
+    Private Sub Answer(sender As Object, e As EventArgs)
+        For Each f As Form In Application.OpenForms.Cast(Of Form)().ToArray()
+            If f.GetType().Name = "MessageBoxForm" AndAlso f.Visible Then
+                Messages.Add(CStr(Field(f, "msgbox_text")))
+                If Answers.Count > 0 AndAlso TypeOf Answers.Peek() Is DialogResult Then
+                    f.DialogResult = CType(Answers.Dequeue(), DialogResult)
+                Else
+                    f.DialogResult = CType(Field(f, "buttons"), Button())(0).DialogResult
+                End If
+            ElseIf f.GetType().Name = "DialogForm" AndAlso f.Visible AndAlso TypeOf Field(f, "owner") Is FileDialog Then
+                Dim dialog As Object = Field(f, "owner")
+                If Answers.Count > 0 AndAlso TypeOf Answers.Peek() Is String Then
+                    CType(Field(dialog, "fileNameComboBox"), ComboBox).Text = CStr(Answers.Dequeue())
+                    CType(Field(dialog, "openSaveButton"), Button).PerformClick()
+                Else
+                    CType(Field(dialog, "cancelButton"), Button).PerformClick()
+                End If
+            End If
+        Next
+    End Sub
+End Module
