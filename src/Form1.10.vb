@@ -237,6 +237,7 @@ Partial Public Class Form1
         Dim rowstart As Integer = 25
         Dim colstart As Integer = 36
 
+        DataGridView1.ClearSelection()    '時間割部分だけを選択する
         For i As Integer = 2 To rowstart
             For j As Integer = 2 To colstart
                 DataGridView1(j, i).Selected = True

@@ -3,10 +3,12 @@ Imports System.Reflection
 Imports System.Threading
 Imports System.Collections.Concurrent
 
+<Assembly: Xunit.CollectionBehavior(DisableTestParallelization:=True)>
+
 ''' <summary>
 ''' Runs each test body on one STA thread, where the program's default forms (My.Forms) live, and
 ''' answers the message boxes and file dialogs that the program opens meanwhile: a queued
-''' DialogResult answers a message box (else its first button), a queued path fills a file dialog
+''' DialogResult answers a message box (else OK, or Yes), a queued path fills a file dialog
 ''' (else it is cancelled). Every message shown is kept in Messages.
 ''' </summary>
 Public Module Ui
@@ -93,7 +95,12 @@ Public Module Ui
                 If Answers.Count > 0 AndAlso TypeOf Answers.Peek() Is DialogResult Then
                     f.DialogResult = CType(Answers.Dequeue(), DialogResult)
                 Else
-                    f.DialogResult = CType(Field(f, "buttons"), Button())(0).DialogResult
+                    Select Case CType(Field(f, "msgbox_buttons"), MessageBoxButtons)
+                        Case MessageBoxButtons.YesNo, MessageBoxButtons.YesNoCancel
+                            f.DialogResult = DialogResult.Yes
+                        Case Else
+                            f.DialogResult = DialogResult.OK
+                    End Select
                 End If
             ElseIf f.GetType().Name = "DialogForm" AndAlso f.Visible AndAlso TypeOf Field(f, "owner") Is FileDialog Then
                 Dim dialog As Object = Field(f, "owner")
@@ -105,5 +112,22 @@ Public Module Ui
                 End If
             End If
         Next
+    End Sub
+End Module
+
+''' <summary>Mouse actions on a grid, raised as the grid raises them for a real drag or click.</summary>
+Public Module Mouse
+    Private Sub Raise(grid As DataGridView, name As String, args As EventArgs)
+        GetType(DataGridView).GetMethod(name, BindingFlags.Instance Or BindingFlags.NonPublic).Invoke(grid, {args})
+    End Sub
+
+    Public Sub Drag(grid As DataGridView, row1 As Integer, column1 As Integer, row2 As Integer, column2 As Integer)
+        Dim press As New MouseEventArgs(MouseButtons.Left, 1, 0, 0, 0)
+        Raise(grid, "OnCellMouseDown", New DataGridViewCellMouseEventArgs(column1, row1, 0, 0, press))
+        Raise(grid, "OnCellMouseUp", New DataGridViewCellMouseEventArgs(column2, row2, 0, 0, press))
+    End Sub
+
+    Public Sub Click(grid As DataGridView, row As Integer, column As Integer)
+        Raise(grid, "OnCellClick", New DataGridViewCellEventArgs(column, row))
     End Sub
 End Module
