@@ -53,9 +53,6 @@ Public Module Ui
     ''' lets prepare write input files there, then shows Form1 as the program's start does.
     ''' </summary>
     Public Sub Start(Optional prepare As Action = Nothing)
-        For Each p As PropertyInfo In GetType(My.MyProject.MyForms).GetProperties()
-            If GetType(Form).IsAssignableFrom(p.PropertyType) Then p.SetValue(My.Forms, Nothing)
-        Next
         Dim src As String = Path.GetFullPath(Path.Combine(AppDomain.CurrentDomain.BaseDirectory, "..", "..", "..", "..", "src"))
         Dim folder As String = Path.Combine(Path.GetTempPath(), "jikanwari-" & Guid.NewGuid().ToString("N"))
         Copy(Path.Combine(src, "Data"), Path.Combine(folder, "Data"))
@@ -65,6 +62,14 @@ Public Module Ui
         Messages.Clear()
         Answers.Clear()
         If prepare IsNot Nothing Then prepare()
+        Restart()
+    End Sub
+
+    ''' <summary>Disposes every default form and shows Form1 again in the same working folder.</summary>
+    Public Sub Restart()
+        For Each p As PropertyInfo In GetType(My.MyProject.MyForms).GetProperties()
+            If GetType(Form).IsAssignableFrom(p.PropertyType) Then p.SetValue(My.Forms, Nothing)
+        Next
         My.Forms.Form1.Show()
     End Sub
 
