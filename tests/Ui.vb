@@ -16,6 +16,7 @@ Public Module Ui
     Private uiThread As Thread
     Public ReadOnly Messages As New List(Of String)
     Public ReadOnly Answers As New Queue(Of Object)
+    Private ReadOnly answered As New HashSet(Of Form)
 
     Public Sub Run(body As Action)
         SyncLock work
@@ -107,14 +108,15 @@ Public Module Ui
                             f.DialogResult = DialogResult.OK
                     End Select
                 End If
-            ElseIf f.GetType().Name = "DialogForm" AndAlso f.Visible AndAlso TypeOf Field(f, "owner") Is FileDialog Then
+            ElseIf f.GetType().Name = "DialogForm" AndAlso f.Visible AndAlso TypeOf Field(f, "owner") Is FileDialog AndAlso answered.Add(f) Then
+                ' The click is posted: it may open a message box (overwrite?) that needs these ticks.
                 Dim dialog As Object = Field(f, "owner")
+                Dim press As String = "cancelButton"
                 If Answers.Count > 0 AndAlso TypeOf Answers.Peek() Is String Then
                     CType(Field(dialog, "fileNameComboBox"), ComboBox).Text = CStr(Answers.Dequeue())
-                    CType(Field(dialog, "openSaveButton"), Button).PerformClick()
-                Else
-                    CType(Field(dialog, "cancelButton"), Button).PerformClick()
+                    press = "openSaveButton"
                 End If
+                f.BeginInvoke(New Action(AddressOf CType(Field(dialog, press), Button).PerformClick))
             End If
         Next
     End Sub
