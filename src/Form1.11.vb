@@ -174,7 +174,7 @@ Partial Public Class Form1
             For i = 1 To 57
                 For j = 1 To 35
                     If teachername(i) <> "×" Then
-                        If cellabsence(j, i) = 1 Then
+                        If cellabsence(j, i) = "×" Then
                             For k = 1 To 24
                                 If cellteach1(j, k) = teachername(i) And cellcolor(j, k) <> 3 Then
                                     For f = 1 To 35
@@ -182,7 +182,7 @@ Partial Public Class Form1
                                         ' lesson, is not fixed, the teacher is not absent there,
                                         ' and its value is not "×", "集" or one of bcontd(1) to
                                         ' bcontd(6).
-                                        If cellvalue(j, k) <> cellvalue(f, k) And cellcolor(f, k) <> 3 And cellabsence(f, i) <> 1 And j <> f And cellvalue(f, k) <> "×" And cellvalue(f, k) <> "集" And cellvalue(f, k) <> bcontd(1) And cellvalue(f, k) <> bcontd(2) And cellvalue(f, k) <> bcontd(3) And cellvalue(f, k) <> bcontd(4) And cellvalue(f, k) <> bcontd(5) And cellvalue(f, k) <> bcontd(6) Then
+                                        If cellvalue(j, k) <> cellvalue(f, k) And cellcolor(f, k) <> 3 And cellabsence(f, i) <> "×" And j <> f And cellvalue(f, k) <> "×" And cellvalue(f, k) <> "集" And cellvalue(f, k) <> bcontd(1) And cellvalue(f, k) <> bcontd(2) And cellvalue(f, k) <> bcontd(3) And cellvalue(f, k) <> bcontd(4) And cellvalue(f, k) <> bcontd(5) And cellvalue(f, k) <> bcontd(6) Then
 
                                             Changetwo(j, k, f)
 
@@ -257,8 +257,8 @@ Partial Public Class Form1
                                 For bc = 1 To 34
                                     ' Dividing by 7 groups slots into seven-slot blocks, used to
                                     ' keep the same lesson from repeating within a block.
-                                    num2 = y \ 7
-                                    num3 = erasenumber2(bc) \ 7
+                                    num2 = (y - 1) \ 7
+                                    num3 = (erasenumber2(bc) - 1) \ 7
                                     ' check13 counts reasons to reject the candidate: the teacher
                                     ' already teaches in that slot in either field, or either
                                     ' lesson would repeat in the other slot's block.
@@ -328,11 +328,11 @@ Partial Public Class Form1
             For i = 1 To num
                 For j = 1 To 35
                     If teachername(i) <> "×" Then
-                        If cellabsence(j, i) = 1 Then
+                        If cellabsence(j, i) = "×" Then
                             For k = 1 To 24
                                 If cellteach1(j, k) = teachername(i) And cellcolor(j, k) <> 3 Then
                                     For f = 1 To 35
-                                        If cellvalue(j, k) <> cellvalue(f, k) And cellcolor(f, k) <> 3 And cellabsence(f, i) <> 1 And j <> f And cellvalue(f, k) <> "×" And cellvalue(f, k) <> "集" And cellvalue(f, k) <> bcontd(1) And cellvalue(f, k) <> bcontd(2) And cellvalue(f, k) <> bcontd(3) And cellvalue(f, k) <> bcontd(4) And cellvalue(f, k) <> bcontd(5) And cellvalue(f, k) <> bcontd(6) Then
+                                        If cellvalue(j, k) <> cellvalue(f, k) And cellcolor(f, k) <> 3 And cellabsence(f, i) <> "×" And j <> f And cellvalue(f, k) <> "×" And cellvalue(f, k) <> "集" And cellvalue(f, k) <> bcontd(1) And cellvalue(f, k) <> bcontd(2) And cellvalue(f, k) <> bcontd(3) And cellvalue(f, k) <> bcontd(4) And cellvalue(f, k) <> bcontd(5) And cellvalue(f, k) <> bcontd(6) Then
 
                                             Changetwo(j, k, f)
 
@@ -460,8 +460,8 @@ Partial Public Class Form1
     End Sub
 
     Private Sub TextBox2_KeyPress(sender As Object, e As KeyPressEventArgs) Handles TextBox2.KeyPress
-        If e.KeyChar < "0"c OrElse
-            "9"c < e.KeyChar AndAlso
+        If (e.KeyChar < "0"c OrElse
+            "9"c < e.KeyChar) AndAlso
             e.KeyChar <> ControlChars.Back Then
             e.Handled = True
         End If
@@ -470,15 +470,15 @@ Partial Public Class Form1
     ''' Keys outside '0' to '9' are discarded before they reach the box.
     ''' </summary>
     Private Sub TextBox4_KeyPress(sender As Object, e As KeyPressEventArgs) Handles TextBox4.KeyPress
-        If e.KeyChar < "0"c OrElse
-            "9"c < e.KeyChar AndAlso
+        If (e.KeyChar < "0"c OrElse
+            "9"c < e.KeyChar) AndAlso
             e.KeyChar <> ControlChars.Back Then
             e.Handled = True
         End If
     End Sub
     Private Sub TextBox3_KeyPress(sender As Object, e As KeyPressEventArgs) Handles TextBox3.KeyPress
-        If e.KeyChar < "0"c OrElse
-            "9"c < e.KeyChar AndAlso
+        If (e.KeyChar < "0"c OrElse
+            "9"c < e.KeyChar) AndAlso
             e.KeyChar <> ControlChars.Back Then
             e.Handled = True
         End If

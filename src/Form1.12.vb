@@ -19,7 +19,7 @@ Partial Public Class Form1
                 i = 1
                 Do
                     If teachername(u) <> "×" Then
-                        If cellabsence(i, u) = 1 Then
+                        If cellabsence(i, u) = "×" Then
                             For j = 1 To 24
                                 If cellteach1(i, j) = teachername(u) And cellcolor(i, j) <> 3 Then
                                     For k = 1 To 35
@@ -27,7 +27,7 @@ Partial Public Class Form1
                                         ' same column and must not be fixed. Teacher u must not be
                                         ' absent there, and k must not hold "×", "集" or any bcontd
                                         ' value. Only the first such k is used.
-                                        If cellvalue(i, j) <> cellvalue(k, j) And cellcolor(k, j) <> 3 And cellabsence(k, u) <> 1 And i <> k And cellvalue(k, j) <> "×" And cellvalue(k, j) <> "集" And cellvalue(k, j) <> bcontd(1) And cellvalue(k, j) <> bcontd(2) And cellvalue(k, j) <> bcontd(3) And cellvalue(k, j) <> bcontd(4) And cellvalue(k, j) <> bcontd(5) And cellvalue(k, j) <> bcontd(6) Then
+                                        If cellvalue(i, j) <> cellvalue(k, j) And cellcolor(k, j) <> 3 And cellabsence(k, u) <> "×" And i <> k And cellvalue(k, j) <> "×" And cellvalue(k, j) <> "集" And cellvalue(k, j) <> bcontd(1) And cellvalue(k, j) <> bcontd(2) And cellvalue(k, j) <> bcontd(3) And cellvalue(k, j) <> bcontd(4) And cellvalue(k, j) <> bcontd(5) And cellvalue(k, j) <> bcontd(6) Then
                                             Call Changetwo(i, j, k)
                                             Exit For
                                         End If
@@ -103,8 +103,8 @@ Partial Public Class Form1
                                         ' The block here comes from integer division of the first
                                         ' index, and only offsets 1 to 6 of it are read. For tt =
                                         ' 9, hu = 1, so slots 8 to 13 are compared.
-                                        hu = tt \ 7
-                                        sru = random(x) \ 7
+                                        hu = (tt - 1) \ 7
+                                        sru = (random(x) - 1) \ 7
                                         hh = 0
                                         For ns = 1 To 24
                                             ' Counts every cell of candidate slot random(x) where
@@ -188,11 +188,11 @@ Partial Public Class Form1
                 i = 1
                 Do
                     If teachername(u) <> "×" Then
-                        If cellabsence(i, u) = 1 Then
+                        If cellabsence(i, u) = "×" Then
                             For j = 1 To 24
                                 If cellteach1(i, j) = teachername(u) And cellcolor(i, j) <> 3 Then
                                     For k = 1 To 35
-                                        If cellvalue(i, j) <> cellvalue(k, j) And cellcolor(k, j) <> 3 And cellabsence(k, u) <> 1 And i <> k And cellvalue(k, j) <> "×" And cellvalue(k, j) <> "集" And cellvalue(k, j) <> bcontd(1) And cellvalue(k, j) <> bcontd(2) And cellvalue(k, j) <> bcontd(3) And cellvalue(k, j) <> bcontd(4) And cellvalue(k, j) <> bcontd(5) And cellvalue(k, j) <> bcontd(6) Then
+                                        If cellvalue(i, j) <> cellvalue(k, j) And cellcolor(k, j) <> 3 And cellabsence(k, u) <> "×" And i <> k And cellvalue(k, j) <> "×" And cellvalue(k, j) <> "集" And cellvalue(k, j) <> bcontd(1) And cellvalue(k, j) <> bcontd(2) And cellvalue(k, j) <> bcontd(3) And cellvalue(k, j) <> bcontd(4) And cellvalue(k, j) <> bcontd(5) And cellvalue(k, j) <> bcontd(6) Then
                                             Call Changetwo(i, j, k)
                                             Exit For
                                         End If
@@ -353,11 +353,11 @@ Partial Public Class Form1
                 i = 1
                 Do
                     If teachername(u) <> "×" Then
-                        If cellabsence(i, u) = 1 Then
+                        If cellabsence(i, u) = "×" Then
                             For j = 1 To 24
                                 If cellteach1(i, j) = teachername(u) And cellcolor(i, j) <> 3 Then
                                     For k = 1 To 35
-                                        If cellvalue(i, j) <> cellvalue(k, j) And cellcolor(k, j) <> 3 And cellabsence(k, u) <> 1 And i <> k And cellvalue(k, j) <> "×" And cellvalue(k, j) <> "集" And cellvalue(k, j) <> bcontd(1) And cellvalue(k, j) <> bcontd(2) And cellvalue(k, j) <> bcontd(3) And cellvalue(k, j) <> bcontd(4) And cellvalue(k, j) <> bcontd(5) And cellvalue(k, j) <> bcontd(6) Then
+                                        If cellvalue(i, j) <> cellvalue(k, j) And cellcolor(k, j) <> 3 And cellabsence(k, u) <> "×" And i <> k And cellvalue(k, j) <> "×" And cellvalue(k, j) <> "集" And cellvalue(k, j) <> bcontd(1) And cellvalue(k, j) <> bcontd(2) And cellvalue(k, j) <> bcontd(3) And cellvalue(k, j) <> bcontd(4) And cellvalue(k, j) <> bcontd(5) And cellvalue(k, j) <> bcontd(6) Then
                                             Call Changetwo(i, j, k)
                                             Exit For
                                         End If

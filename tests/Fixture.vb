@@ -42,17 +42,17 @@ Public Module Fixture
         Return Teachers(2 * (g - 1) + (s + k + 1) Mod 2)
     End Function
 
-    ''' <summary>gradeN-base.txt: per class a marker and 28 subjects, rooms, teachers 1 and 2.</summary>
+    ''' <summary>gradeN-base.txt: per class a marker and 28 subjects, rooms, teachers 1 and 2 (one teacher is named twice).</summary>
     Public Sub WriteGrade(g As Integer)
         Dim f As New List(Of String)
         For k As Integer = 1 To 8
             f.Add(g.ToString & "-" & k.ToString)
             For field As Integer = 1 To 4
                 For row As Integer = 1 To 28
-                    If k > 2 Or row > 5 Or field = 4 Then
+                    If k > 2 Or row > 5 Then
                         f.Add("×")
                     Else
-                        f.Add({Subjects(row - 1), g.ToString & "-" & k.ToString, Teacher(g, k, row - 1)}(field - 1))
+                        f.Add({Subjects(row - 1), g.ToString & "-" & k.ToString, Teacher(g, k, row - 1), Teacher(g, k, row - 1)}(field - 1))
                     End If
                 Next
             Next
