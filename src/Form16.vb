@@ -628,6 +628,7 @@ Public Class Form16
                 xlSheet = xlBook.Sheets(1)
 
                 '表示
+                累計呼び込み()   '他の週は保存済みのまま残す
                 Dim trns As Integer = Integer.Parse(TextBox3.Text)
 
                 For y = 1 To 24
@@ -735,8 +736,8 @@ Public Class Form16
     End Sub
 
     Private Sub TextBox1_KeyPress(sender As Object, e As KeyPressEventArgs) Handles TextBox1.KeyPress
-        ' Every character outside '0'-'9' is swallowed, Backspace included. Pasted text is not
-        ' filtered here.
+        ' Every character outside '0'-'9' but Backspace is swallowed. Pasted text is not filtered
+        ' here.
         If (e.KeyChar < "0"c OrElse "9"c < e.KeyChar) AndAlso e.KeyChar <> ControlChars.Back Then e.Handled = True
     End Sub
 
@@ -832,6 +833,7 @@ Public Class Form16
         Dim MojiHaritu As DataObject
 
         ' 全ての行と列のセルを選択します。
+        DataGridView1.ClearSelection()
         For numm1 As Integer = 1 To 25
             ' This covers rows 1..25 and columns 1..22, so subject names and class names are
             ' copied along with the counts. Column 22 exists only when hyouji is 0.
@@ -954,6 +956,7 @@ Public Class Form16
         Dim MojiHaritu As DataObject
 
         ' 全ての行と列のセルを選択します。
+        DataGridView1.ClearSelection()
         For numm1 As Integer = 2 To 25
             ' This copies only the count area (rows 2..25, columns 2..22), so Button14 can paste
             ' it back at the same origin.
@@ -991,12 +994,15 @@ Public Class Form16
         If dw > -1 And dw < 51 Then
             Try
                 '表示
+                累計呼び込み()   '他の週は保存済みのまま残す
                 Dim trns As Integer = Integer.Parse(TextBox5.Text)
                 For y = 1 To 24
                     For x = 1 To 21
-                        ' A cell that is empty or not a number throws here, unlike the TryParse in
-                        ' Button1. Classes already copied stay in cudata and nothing is saved.
-                        Form1.cudata(trns, x, y) = CInt(DataGridView1.Rows(y + 1).Cells(x + 1).Value)
+                        ' Blank or non-numeric cells, such as those of classes named "×", are
+                        ' stored as 0, as in Button1.
+                        Dim n As Integer
+                        Integer.TryParse(System.Convert.ToString(DataGridView1.Rows(y + 1).Cells(x + 1).Value), n)
+                        Form1.cudata(trns, x, y) = n
                     Next
                 Next
                 年間データ保存()

@@ -151,11 +151,9 @@ Public Class SolverTests
         Ui.Run(Sub()
                    Ui.Start(AddressOf Fixture.WriteSchool)
                    For Each box As TextBox In {Form1.TextBox2, Form1.TextBox3, Form1.TextBox4}
-                       For Each key As Char In {"7"c, ControlChars.Back, "a"c}
-                           Dim press As New KeyPressEventArgs(key)
-                           GetType(Control).GetMethod("OnKeyPress", Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic).Invoke(box, {press})
-                           Assert.Equal(key = "a"c, press.Handled)
-                       Next
+                       Assert.False(Mouse.Press(box, "7"c))
+                       Assert.False(Mouse.Press(box, ControlChars.Back))
+                       Assert.True(Mouse.Press(box, "a"c))
                    Next
                End Sub)
     End Sub

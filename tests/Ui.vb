@@ -122,7 +122,7 @@ Public Module Ui
     End Sub
 End Module
 
-''' <summary>Mouse actions on a grid, raised as the grid raises them for a real drag or click.</summary>
+''' <summary>Mouse actions on a grid and key presses in a box, raised as the controls raise them.</summary>
 Public Module Mouse
     Private Sub Raise(grid As DataGridView, name As String, args As EventArgs)
         GetType(DataGridView).GetMethod(name, BindingFlags.Instance Or BindingFlags.NonPublic).Invoke(grid, {args})
@@ -137,4 +137,11 @@ Public Module Mouse
     Public Sub Click(grid As DataGridView, row As Integer, column As Integer)
         Raise(grid, "OnCellClick", New DataGridViewCellEventArgs(column, row))
     End Sub
+
+    ''' <summary>Types key into box and tells whether its KeyPress handler swallowed it.</summary>
+    Public Function Press(box As TextBox, key As Char) As Boolean
+        Dim args As New KeyPressEventArgs(key)
+        GetType(Control).GetMethod("OnKeyPress", BindingFlags.Instance Or BindingFlags.NonPublic).Invoke(box, {args})
+        Return args.Handled
+    End Function
 End Module
