@@ -42,7 +42,6 @@ Public Class Form8
         For i As Integer = 1 To 36 Step 7
             dgv.Columns(i).DividerWidth = 2
         Next
-        dgv.Rows(1).DividerHeight = 2
         For Each column As DataGridViewColumn In dgv.Columns
             column.SortMode = DataGridViewColumnSortMode.NotSortable
         Next
