@@ -55,12 +55,15 @@ Public Class TeacherWindowTests
     End Sub
 
     <Fact>
-    Public Sub Form9ListsTheHoursOfEveryTeacher()
+    Public Sub Form9ListsTheRecalculatedHoursOfEveryTeacher()
         Ui.Run(Sub()
                    StartWithWeek()
+                   Form1.cellsubject(1, 1) = "×"   'a lesson of 田中 dropped
+                   Form1.Button29.PerformClick()
                    Form1.Button22.PerformClick()
                    Dim grid As DataGridView = Form9.DataGridView1
                    Assert.Equal(6, grid.Rows.Cast(Of DataGridViewRow).Count(Function(r) Not r.IsNewRow))
+                   Assert.Equal({"田中", "34", "2", "0"}, Enumerable.Range(0, 4).Select(Function(c) CStr(grid.Rows(0).Cells(c).Value)))
                    Assert.Equal({"鈴木", "35", "1", "0"}, Enumerable.Range(0, 4).Select(Function(c) CStr(grid.Rows(2).Cells(c).Value)))
                End Sub)
     End Sub
