@@ -142,11 +142,7 @@ Public Class EditTests
     <Fact>
     Public Sub CopyToClipboardThenPasteBack()
         Ui.Run(Sub()
-                   Ui.Start(Sub()
-                                Fixture.WriteSchool()
-                                Fixture.WriteTimetable("Data/Backup/week.txt", 0)
-                            End Sub)
-                   Load("Data/Backup/week.txt")
+                   Ui.StartWithWeek()
                    Form1.Button37.PerformClick()
                    Assert.StartsWith(Fixture.Week(1, 1) & vbTab & Fixture.Week(1, 2), Clipboard.GetText())
                    Form1.Button8.PerformClick()

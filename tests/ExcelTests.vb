@@ -4,21 +4,11 @@ Imports Xunit
 
 ''' <summary>The print export (Button30), the print data (Button31) and Form16's import, through the Excel stand-in.</summary>
 Public Class ExcelTests
-    Private Shared Sub StartWithWeek()
-        Ui.Start(Sub()
-                     Fixture.WriteSchool()
-                     Fixture.WriteTimetable("Data/Backup/week.txt", 0)
-                 End Sub)
-        Form1.cellabsence(3, 1) = "×"
-        Ui.Answers.Enqueue(Path.GetFullPath("Data/Backup/week.txt"))
-        Form1.Button7.PerformClick()
-        Ui.Messages.Clear()
-    End Sub
-
     <Fact>
     Public Sub PrintExportWritesClassesTimetableTeachersAndAbsences()
         Ui.Run(Sub()
-                   StartWithWeek()
+                   Ui.StartWithWeek()
+                   Form1.cellabsence(3, 1) = "×"
                    Form1.Button30.PerformClick()
                    Assert.Equal({"Excelへのコピーが終了しました。"}, Ui.Messages)
                    Using book As New XLWorkbook("Data/PrintTemp/時間割印刷.xlsx")
@@ -39,7 +29,8 @@ Public Class ExcelTests
     <Fact>
     Public Sub PrintDataKeepsThePreviousFileAndWritesTheLayout()
         Ui.Run(Sub()
-                   StartWithWeek()
+                   Ui.StartWithWeek()
+                   Form1.cellabsence(3, 1) = "×"
                    File.WriteAllText("Data/PrintTemp/PrintdataBackup01.txt", "old")
                    Ui.Answers.Enqueue(Path.GetFullPath("Data/PrintTemp/PrintdataBackup01.txt"))
                    Form1.Button31.PerformClick()
@@ -57,7 +48,7 @@ Public Class ExcelTests
     <Fact>
     Public Sub Form16ImportsAWorkbookIntoAWeek()
         Ui.Run(Sub()
-                   StartWithWeek()
+                   Ui.StartWithWeek()
                    Using book As New XLWorkbook()
                        Dim sheet As IXLWorksheet = book.AddWorksheet("集計")
                        sheet.Cell("C3").Value = 4

@@ -3,16 +3,6 @@ Imports Xunit
 
 ''' <summary>Checks and solvers on the fixture's week, where classes 1 and 2 of a grade often share a teacher in one period.</summary>
 Public Class SolverTests
-    Private Shared Sub StartWithWeek()
-        Ui.Start(Sub()
-                     Fixture.WriteSchool()
-                     Fixture.WriteTimetable("Data/Backup/week.txt", 0)
-                 End Sub)
-        Ui.Answers.Enqueue(Path.GetFullPath("Data/Backup/week.txt"))
-        Form1.Button7.PerformClick()
-        Ui.Messages.Clear()
-    End Sub
-
     ''' <summary>Pairs of classes taught by one teacher in one period.</summary>
     Private Shared Function Clashes() As Integer
         Dim n As Integer = 0
@@ -38,7 +28,7 @@ Public Class SolverTests
     <Fact>
     Public Sub AnUnknownSubjectIsReportedAndTheSolversRefuse()
         Ui.Run(Sub()
-                   StartWithWeek()
+                   Ui.StartWithWeek()
                    Mouse.Drag(Form1.DataGridView1, 3, 5, 3, 5)
                    Form1.TextBox1.Text = "音"
                    Form1.Button1.PerformClick()
@@ -57,7 +47,7 @@ Public Class SolverTests
     <Fact>
     Public Sub InputCheckPassesAndRoomsAndTeachersAreAssigned()
         Ui.Run(Sub()
-                   StartWithWeek()
+                   Ui.StartWithWeek()
                    Form1.cellteach1(3, 2) = ""
                    Form1.Button20.PerformClick()
                    Assert.Empty(Ui.Messages)
@@ -71,7 +61,7 @@ Public Class SolverTests
     <Fact>
     Public Sub ClashCheckColoursTwoClassesSharingATeacher()
         Ui.Run(Sub()
-                   StartWithWeek()
+                   Ui.StartWithWeek()
                    Form1.CheckBox2.Checked = True
                    Assert.Equal(Color.Yellow, Back(2, 1))
                    Form1.Button23.PerformClick()
@@ -87,7 +77,7 @@ Public Class SolverTests
     <Fact>
     Public Sub AutomaticArrangementLowersTheClashes()
         Ui.Run(Sub()
-                   StartWithWeek()
+                   Ui.StartWithWeek()
                    Dim before As Integer = Clashes()
                    Dim lessonsBefore() As String = Lessons()
                    Form1.Button10.PerformClick()
@@ -100,7 +90,7 @@ Public Class SolverTests
     <Fact>
     Public Sub HoursCheckThenRepeatedArrangement()
         Ui.Run(Sub()
-                   StartWithWeek()
+                   Ui.StartWithWeek()
                    Form1.Button35.PerformClick()
                    Assert.Equal(6, Ui.Messages.Count)
                    Assert.All(Ui.Messages, Sub(m) Assert.Contains("教諭の時数が週の最大時数+休みに近いです", m))
@@ -120,7 +110,7 @@ Public Class SolverTests
     <InlineData("Button41")>
     Public Sub TeacherPriorityPassesMoveLessonsOutOfAbsences(button As String)
         Ui.Run(Sub()
-                   StartWithWeek()
+                   Ui.StartWithWeek()
                    Form1.cellabsence(6, 1) = "×"   '田中, who teaches classes 1 and 2 in slot 6
                    Dim lessonsBefore() As String = Lessons()
                    CType(Form1.Controls.Find(button, True)(0), Button).PerformClick()
@@ -132,7 +122,7 @@ Public Class SolverTests
     <Fact>
     Public Sub PanelPassesRedrawTheGridFromTheArrays()
         Ui.Run(Sub()
-                   StartWithWeek()
+                   Ui.StartWithWeek()
                    Form1.Button40.PerformClick()   'ranks the teachers, as the passes expect
                    Dim lessonsBefore() As String = Lessons()
                    Form1.Button34.PerformClick()

@@ -6,13 +6,7 @@ Public Class TallyTests
     Private Shared ReadOnly AllData As String = "Data/RealTotal/CumulativeTotal/alldata.txt"
 
     Private Shared Sub OpenWithWeek(Optional prepare As Action = Nothing)
-        Ui.Start(Sub()
-                     Fixture.WriteSchool()
-                     Fixture.WriteTimetable("Data/Backup/week.txt", 0)
-                     If prepare IsNot Nothing Then prepare()
-                 End Sub)
-        Ui.Answers.Enqueue(Path.GetFullPath("Data/Backup/week.txt"))
-        Form1.Button7.PerformClick()
+        Ui.StartWithWeek(prepare)
         Form1.Button25.PerformClick()
         Ui.Messages.Clear()
     End Sub

@@ -3,20 +3,10 @@ Imports Xunit
 
 ''' <summary>Teacher absences (Form7), schedule (Form8), hours (Form9) and the views Form10/11/12/14/23.</summary>
 Public Class TeacherWindowTests
-    Private Shared Sub StartWithWeek()
-        Ui.Start(Sub()
-                     Fixture.WriteSchool()
-                     Fixture.WriteTimetable("Data/Backup/week.txt", 0)
-                 End Sub)
-        Ui.Answers.Enqueue(Path.GetFullPath("Data/Backup/week.txt"))
-        Form1.Button7.PerformClick()
-        Ui.Messages.Clear()
-    End Sub
-
     <Fact>
     Public Sub AbsencesEnteredInForm7ReachTheHoursCheck()
         Ui.Run(Sub()
-                   StartWithWeek()
+                   Ui.StartWithWeek()
                    Form1.Button16.PerformClick()
                    For slot As Integer = 1 To 7
                        Mouse.Click(Form7.DataGridView1, 2, slot + 1)
@@ -57,7 +47,7 @@ Public Class TeacherWindowTests
     <Fact>
     Public Sub Form9ListsTheRecalculatedHoursOfEveryTeacher()
         Ui.Run(Sub()
-                   StartWithWeek()
+                   Ui.StartWithWeek()
                    Form1.cellsubject(1, 1) = "×"   'a lesson of 田中 dropped
                    Form1.Button29.PerformClick()
                    Form1.Button22.PerformClick()
@@ -71,7 +61,7 @@ Public Class TeacherWindowTests
     <Fact>
     Public Sub ViewsOpenFromTheirButtons()
         Ui.Run(Sub()
-                   StartWithWeek()
+                   Ui.StartWithWeek()
                    Form1.Button12.PerformClick()
                    Form1.Button13.PerformClick()
                    Form1.Button21.PerformClick()

@@ -74,6 +74,18 @@ Public Module Ui
         My.Forms.Form1.Show()
     End Sub
 
+    ''' <summary>Starts with the fixture's school and loads its week through Button7, as a user would.</summary>
+    Public Sub StartWithWeek(Optional prepare As Action = Nothing)
+        Start(Sub()
+                  Fixture.WriteSchool()
+                  Fixture.WriteTimetable("Data/Backup/week.txt", 0)
+                  If prepare IsNot Nothing Then prepare()
+              End Sub)
+        Answers.Enqueue(Path.GetFullPath("Data/Backup/week.txt"))
+        My.Forms.Form1.Button7.PerformClick()
+        Messages.Clear()
+    End Sub
+
     Private Sub Copy(from As String, target As String)
         Directory.CreateDirectory(target)
         For Each d As String In Directory.GetDirectories(from)
