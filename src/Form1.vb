@@ -105,7 +105,7 @@ Partial Public Class Form1
     Private form6check As Boolean
 
     Private misscheck As Boolean 'チェックの重複を防ぐ
-    Private misscheck1 As Boolean
+    Public misscheck1 As Boolean
     ''' <summary>
     ''' temp1 and temp2 keep the (36, 25) cell shape, so a saved grid can be copied back element for
     ''' element when a set is undone.

@@ -119,14 +119,30 @@ Public Class SolverTests
                End Sub)
     End Sub
 
+    ''' <summary>
+    ''' A week the teacher-priority passes can mend: 田中 teaches classes 1 and 2 in slot 1; class 2
+    ''' has 英 (佐藤) in periods 1 to 6 of the other days, and all else is "×".
+    ''' </summary>
+    Private Shared Sub WriteOneClash()
+        Fixture.Write("Data/Backup/week.txt", Enumerable.Range(0, 1680).Select(
+            Function(i)
+                Dim c As Integer = (i Mod 840) \ 35 + 1, s As Integer = i Mod 35 + 1
+                If i >= 840 Then Return "0"
+                If s = 1 And c <= 2 Then Return If(c = 1, "国", "数")
+                Return If(c = 2 And s > 7 And (s - 1) Mod 7 < 6, "英", "×")
+            End Function))
+    End Sub
+
     <Fact>
-    Public Sub PanelPassesRedrawTheGridFromTheArrays()
+    Public Sub PanelPassesPrepareThemselvesAndRedrawTheGridFromTheArrays()
         Ui.Run(Sub()
-                   Ui.StartWithWeek()
-                   Form1.Button40.PerformClick()   'ranks the teachers, as the passes expect
+                   Ui.StartWithWeek(AddressOf WriteOneClash)
                    Dim lessonsBefore() As String = Lessons()
                    Form1.Button34.PerformClick()
-                   For Each b As Button In {Form25.Button1, Form25.Button2, Form25.Button3, Form25.Button4, Form25.Button5, Form25.Button6}
+                   Form25.Button4.PerformClick()   'from the start: the pass ranks the teachers itself
+                   Assert.NotEqual("数", Form1.DataGridView1.Rows(3).Cells(2).Value)
+                   Assert.NotEqual(Form1.cellteach1(1, 1), Form1.cellteach1(1, 2))
+                   For Each b As Button In {Form25.Button1, Form25.Button2, Form25.Button3, Form25.Button5, Form25.Button6}
                        b.PerformClick()
                    Next
                    Assert.Equal(lessonsBefore, Lessons())
