@@ -19,6 +19,7 @@ Public Class Form2
 
     '選択した範囲にこの教科を入れる
     Private Sub Button1_Click(sender As Object, e As EventArgs) Handles Button1.Click
+        If Form1.ro1 < 2 Or Form1.co1 < 2 Then Exit Sub   '見出しにかかる範囲や、まだ選んでいない時は入れない
         Form1.TextBox1.Text = TextBox1.Text
         Form1.Copywork()
     End Sub

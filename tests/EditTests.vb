@@ -53,10 +53,14 @@ Public Class EditTests
     Public Sub PaletteFillsFixesAndReleasesASubject()
         Ui.Run(Sub()
                    Ui.Start(AddressOf Fixture.WriteSchool)
-                   Mouse.Drag(Form1.DataGridView1, 2, 2, 2, 3)
                    Form1.Button2.PerformClick()
                    Mouse.Click(Form2.DataGridView1, 0, 2)   'third subject head
                    Assert.Equal("英", Form2.TextBox1.Text)
+                   Form2.Button1.PerformClick()   'nothing chosen yet
+                   Mouse.Drag(Form1.DataGridView1, 1, 2, 1, 3)   'the period row
+                   Form2.Button1.PerformClick()
+                   Assert.Equal("1", Cell(1, 2))
+                   Mouse.Drag(Form1.DataGridView1, 2, 2, 2, 3)
                    Form2.Button1.PerformClick()
                    Assert.Equal("英", Cell(2, 2))
                    Assert.Equal("英", Cell(2, 3))
