@@ -247,6 +247,9 @@ Public Class Form16
     End Sub
 
     Private Sub Form16_Load(sender As Object, e As EventArgs) Handles MyBase.Load
+        ' numcheck defaults to 1, set before AutoLoad so that the week restored into TextBox1
+        ' replaces it through TextBox1_TextChanged.
+        numcheck = 1
         AutoLoad()
         迄表示(0)
         rukeihan = False
@@ -255,10 +258,6 @@ Public Class Form16
         GroupBox3.Hide()
         GroupBox5.Hide()
         GroupBox6.Hide()
-
-        ' This runs after AutoLoad, so it overrides any numcheck that TextBox1_TextChanged set
-        ' from the restored text. Button2 uses 1 until TextBox1 is edited.
-        numcheck = 1
 
     End Sub
 

@@ -67,10 +67,12 @@ Public Class TallyTests
     End Sub
 
     <Fact>
-    Public Sub CumulativeSumAddsTheWeeksUpToN()
+    Public Sub CumulativeSumAddsTheWeeksUpToTheRestoredN()
         Ui.Run(Sub()
                    OpenWithWeek(Sub() WriteYear(Function(k, a, c) If(k < 3, k + 1, 100)))
                    Form16.TextBox1.Text = "2"
+                   Form16.Close()
+                   Form1.Button25.PerformClick()
                    Form16.Button2.PerformClick()
                    Assert.Equal("6", Cell(2, 2))
                    Assert.Equal("6", Cell(25, 22))
