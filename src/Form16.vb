@@ -14,6 +14,11 @@ Public Class Form16
     ''' </summary>
     Dim rukeihan As Boolean
     ''' <summary>
+    ''' False after 累計呼び込み failed on an existing alldata.txt, so that no caller saves the
+    ''' partly loaded year over it. A missing file is a new year and may be written.
+    ''' </summary>
+    Dim yobiok As Boolean
+    ''' <summary>
     ''' Corners of the last mouse selection, used by Button5 as an inclusive rectangle. The MouseUp
     ''' handler orders them so that co1 &lt;= co2 and ro1 &lt;= ro2.
     ''' </summary>
@@ -263,7 +268,8 @@ Public Class Form16
 
     Private Sub Button1_Click(sender As Object, e As EventArgs) Handles Button1.Click
         '累計集計
-        If Integer.TryParse(TextBox1.Text, numcheck) Then
+        ' A week over 50 is refused before numcheck is taken, so numcheck keeps its last good week.
+        If Val(TextBox1.Text) < 51 AndAlso Integer.TryParse(TextBox1.Text, numcheck) Then
         Else
             MessageBox.Show("1～50の数字を入力してください。")
             Exit Sub
@@ -291,6 +297,7 @@ Public Class Form16
         ' week numcheck is replaced.
         If result = DialogResult.OK Then
             累計呼び込み()
+            If Not yobiok Then Exit Sub
 
             For y = 1 To 24
                 ' x follows the grid columns 2..22, so cudata index 15 is the 合計 column and 16..21
@@ -354,10 +361,12 @@ Public Class Form16
         sfd.InitialDirectory = sdp
 
         sfd.Title = "保存するファイルを選択してください"
-        ' The dialog result is not checked. On Cancel, FileName keeps the preset alldata.txt path
-        ' and the write still happens.
+        sfd.RestoreDirectory = True
+        ' On Cancel nothing is written.
         If sfd.ShowDialog() = DialogResult.OK Then
             '何もしない
+        Else
+            Exit Sub
         End If
 
         Try
@@ -426,8 +435,11 @@ Public Class Form16
         sfd.InitialDirectory = sdp
 
         sfd.Title = "保存するファイルを選択してください"
+        sfd.RestoreDirectory = True
         If sfd.ShowDialog() = DialogResult.OK Then
             '何もしない
+        Else
+            Exit Sub
         End If
 
         Try
@@ -468,6 +480,7 @@ Public Class Form16
         Dim ofd As New OpenFileDialog()
         ofd.InitialDirectory = FilePath
         ofd.FileName = FilePath
+        yobiok = True
         Try
             sr = New StreamReader(ofd.FileName,
                                     System.Text.Encoding.GetEncoding("utf-8"))
@@ -494,6 +507,7 @@ Public Class Form16
 
         Catch ex As Exception
             MessageBox.Show(ex.Message, "呼込できませんでした。")
+            yobiok = Not File.Exists(FilePath)
         Finally
             If sr IsNot Nothing Then
                 sr.Close()
@@ -628,6 +642,7 @@ Public Class Form16
 
                 '表示
                 累計呼び込み()   '他の週は保存済みのまま残す
+                If Not yobiok Then Exit Sub
                 Dim trns As Integer = Integer.Parse(TextBox3.Text)
 
                 For y = 1 To 24
@@ -775,14 +790,14 @@ Public Class Form16
             co2 = co1
             co1 = c
 
-            gleft = 32 * co1
+            gleft = 32 * co1 - 40
         End If
         If ro1 > ro2 Then
             c = ro2
             ro2 = ro1
             ro1 = c
 
-            gtop = 18 * ro1 - 40
+            gtop = 18 * ro1
         End If
 
         GroupBox6.Top = gtop
@@ -866,6 +881,8 @@ Public Class Form16
         Dim g As Graphics = Graphics.FromImage(bmpNew)
 
         g.DrawImage(bmp, -27, -30)
+        g.Dispose()
+        bmp.Dispose()
 
         Dim result As DialogResult = MessageBox.Show("クリックボードにコピーしますか？",
                                          "",
@@ -874,6 +891,8 @@ Public Class Form16
         If result = DialogResult.Yes Then
             Clipboard.SetDataObject(bmpNew)
             MessageBox.Show("クリックボードにコピーしました。")
+        Else
+            bmpNew.Dispose()
         End If
 
 
@@ -994,6 +1013,7 @@ Public Class Form16
             Try
                 '表示
                 累計呼び込み()   '他の週は保存済みのまま残す
+                If Not yobiok Then Exit Sub
                 Dim trns As Integer = Integer.Parse(TextBox5.Text)
                 For y = 1 To 24
                     For x = 1 To 21

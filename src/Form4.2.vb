@@ -246,8 +246,8 @@ Partial Public Class Form4
         tro = ro2 - ro1
         For r = ro1 To ro2
             For c = co1 To co2
-                ' tempcopy is indexed from 1, relative to the top-left cell of the range. When co2
-                ' < co1 or ro2 < ro1 the loops do not run and nothing is copied.
+                ' tempcopy is indexed from 1, relative to the top-left cell of the range, which
+                ' CellMouseUp puts in ro1, co1.
                 tempcopy(c - co1 + 1, r - ro1 + 1) = DataGridView1.Rows(r).Cells(c).Value
             Next
         Next
@@ -303,8 +303,11 @@ Partial Public Class Form4
         'はじめに表示されるフォルダを指定する
         'タイトルを設定する
         sfd.Title = "保存するファイルを選択してください"
+        sfd.RestoreDirectory = True
         'ダイアログを表示する
         If sfd.ShowDialog() = DialogResult.OK Then
+        Else
+            Exit Sub
         End If
 
         Try
@@ -440,8 +443,11 @@ Partial Public Class Form4
         ofd.FileName = selectFolder + "grade1-1.txt"
         '[ファイルの参照]ダイアログのタイトルを指定する
         ofd.Title = "開くファイルを選択してください"
+        ofd.RestoreDirectory = True
         If ofd.ShowDialog() = DialogResult.OK Then
             '[開く]ボタンが選択された時の処理
+        Else
+            Exit Sub
         End If
 
         Try

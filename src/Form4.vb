@@ -228,6 +228,19 @@ Partial Public Class Form4
     Private Sub DataGridView1_CellMouseUp(sender As Object, e As DataGridViewCellMouseEventArgs) Handles DataGridView1.CellMouseUp
         co2 = e.ColumnIndex
         ro2 = e.RowIndex
+        ' The corners are ordered, as in Form16, so that a drag up or left fills and copies the
+        ' same rectangle as a drag down or right.
+        Dim c As Integer
+        If co1 > co2 Then
+            c = co2
+            co2 = co1
+            co1 = c
+        End If
+        If ro1 > ro2 Then
+            c = ro2
+            ro2 = ro1
+            ro1 = c
+        End If
         ' cellkosu holds the number of selected cells.
         cellkosu = DataGridView1.GetCellCount(DataGridViewElementStates.Selected)
         GroupBox1.Top = gtop
@@ -254,9 +267,8 @@ Partial Public Class Form4
     End Sub
 
     Private Sub Button111_Click(sender As Object, e As EventArgs) Handles Button111.Click
-        ' This fills the rectangle from the mouse-down cell to the mouse-up cell. If the drag went
-        ' up or left, ro2 < ro1 or co2 < co1, so the loops run zero times and nothing is written.
-        ' Cells already marked "×" are overwritten like any other cell.
+        ' This fills the rectangle from the mouse-down cell to the mouse-up cell, whichever way the
+        ' drag went. Cells already marked "×" are overwritten like any other cell.
         For n10 = ro1 To ro2
             For n11 = co1 To co2
                 DataGridView1.Rows(n10).Cells(n11).Value = TextBox15.Text

@@ -378,10 +378,13 @@ Partial Public Class Form5
         sfd.InitialDirectory = current_dir
         'タイトル
         sfd.Title = "保存するファイルを選択してください"
+        sfd.RestoreDirectory = True
 
 
         If sfd.ShowDialog() = DialogResult.OK Then
 
+        Else
+            Exit Sub
         End If
 
 
@@ -516,9 +519,12 @@ Partial Public Class Form5
 
         'タイトルを設定する
         ofd.Title = "開くファイルを選択してください"
+        ofd.RestoreDirectory = True
 
 
         If ofd.ShowDialog() = DialogResult.OK Then
+        Else
+            Exit Sub
         End If
 
 

@@ -200,6 +200,19 @@ Partial Public Class Form5
 
         co2 = e.ColumnIndex
         ro2 = e.RowIndex
+        ' The corners are ordered, as in Form16, so that a drag up or left fills and copies the
+        ' same rectangle as a drag down or right.
+        Dim c As Integer
+        If co1 > co2 Then
+            c = co2
+            co2 = co1
+            co1 = c
+        End If
+        If ro1 > ro2 Then
+            c = ro2
+            ro2 = ro1
+            ro1 = c
+        End If
         cellkosu = DataGridView1.GetCellCount(DataGridViewElementStates.Selected)
 
         GroupBox1.Top = gtop
@@ -245,8 +258,7 @@ Partial Public Class Form5
     Public Sub Copywork()
         Dim i As Integer
         Dim j As Integer
-        ' The loops only count upward. When a drag ends above or to the left of where it began, no
-        ' cell changes.
+        ' The loops count upward from the top-left corner, which CellMouseUp puts in ro1, co1.
         For i = ro1 To ro2
             For j = co1 To co2
                 DataGridView1.Rows(i).Cells(j).Value = TextBox15.Text

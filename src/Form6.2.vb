@@ -405,10 +405,13 @@ Partial Public Class Form6
         sfd.FileName = FILEPATH3 & TextBox16.Text '以前読み込んだファイル名を既定として保存
         sfd.InitialDirectory = FILEPATH3      'カレントフォルダをダイアログに反映.
         sfd.Title = "保存するファイルを選択してください" 'ダイアログタイトルを変更.
+        sfd.RestoreDirectory = True
 
         'OKボタンがクリックされたとき、選択されたファイル名を取得.
         If sfd.ShowDialog() = DialogResult.OK Then
             'フルパス入手が可能.
+        Else
+            Exit Sub
         End If
         Try
             ' ファイル書込
@@ -532,9 +535,12 @@ Partial Public Class Form6
         ofd.InitialDirectory = DirFILE
         ofd.FileName = DirFILE & "grade3-1.txt"
         ofd.Title = "開くファイルを選択してください"
+        ofd.RestoreDirectory = True
 
         If ofd.ShowDialog() = DialogResult.OK Then
             'フルパス入手が可能.
+        Else
+            Exit Sub
         End If
         Try
             ' 呼込作業　ofd.Filenameから呼込

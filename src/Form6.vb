@@ -215,6 +215,19 @@ Partial Public Class Form6
     Private Sub DataGridView1_CellMouseUp(sender As Object, e As DataGridViewCellMouseEventArgs) Handles DataGridView1.CellMouseUp
         co2 = e.ColumnIndex
         ro2 = e.RowIndex
+        ' The corners are ordered, as in Form16, so that a drag up or left fills and copies the
+        ' same rectangle as a drag down or right.
+        Dim c As Integer
+        If co1 > co2 Then
+            c = co2
+            co2 = co1
+            co1 = c
+        End If
+        If ro1 > ro2 Then
+            c = ro2
+            ro2 = ro1
+            ro1 = c
+        End If
 
         ' Counts the selected cells. Copywork does not use this count.
         cellkosu = DataGridView1.GetCellCount(DataGridViewElementStates.Selected)
@@ -260,8 +273,7 @@ Partial Public Class Form6
     End Sub
     Public Sub Copywork()
         ' The rectangle comes from the cells under mouse-down and mouse-up, not from the grid's
-        ' selection. If the drag ended above or left of its start, a loop runs zero times and
-        ' nothing is written.
+        ' selection, whichever way the drag went.
         For x = ro1 To ro2
             For y = co1 To co2
                 DataGridView1.Rows(x).Cells(y).Value = TextBox15.Text

@@ -77,6 +77,11 @@ Public Class GradeTableTests
                    Find(Of Button)(form, "Button113").PerformClick()
                    Assert.Equal("国", grid.Rows(3).Cells(9).Value)
                    Assert.Equal("理科室", grid.Rows(4).Cells(8).Value)
+                   Mouse.Drag(grid, 6, 14, 5, 13)   'drawn up and left
+                   Find(Of TextBox)(form, "TextBox15").Text = "音楽室"
+                   Find(Of Button)(form, "Button111").PerformClick()
+                   Assert.Equal("音楽室", grid.Rows(5).Cells(13).Value)
+                   Assert.Equal("音楽室", grid.Rows(6).Cells(14).Value)
                    Find(Of Button)(form, "Button116").PerformClick()
                    Assert.Equal("理科室", GradeList(grade)(2, 3, 2))
                    Assert.Equal("国", GradeList(grade)(1, 2, 3))
@@ -93,6 +98,8 @@ Public Class GradeTableTests
                    Dim original As String = File.ReadAllText(BaseFile(grade))
                    Dim form As Form = Table(grade)
                    Dim grid As DataGridView = Find(Of DataGridView)(form, "DataGridView1")
+                   Find(Of Button)(form, "Button114").PerformClick()   'the dialog is cancelled
+                   Assert.Equal(original, File.ReadAllText(BaseFile(grade)))
                    Ui.Answers.Enqueue(BaseFile(grade))
                    Find(Of Button)(form, "Button114").PerformClick()
                    Assert.Equal(original, File.ReadAllText(Path.ChangeExtension(BaseFile(grade), Nothing) & "backup.txt"))
@@ -100,6 +107,9 @@ Public Class GradeTableTests
                    Assert.Equal(original.Substring(20), saved.Substring(20))
                    grid.Rows(3).Cells(9).Value = "音"
                    GradeList(grade)(2, 2, 3) = "音"
+                   Ui.Messages.Clear()
+                   Find(Of Button)(form, "Button115").PerformClick()   'the dialog is cancelled
+                   Assert.Empty(Ui.Messages)
                    Ui.Answers.Enqueue(BaseFile(grade))
                    Find(Of Button)(form, "Button115").PerformClick()
                    Assert.Equal(Fixture.Teacher(grade, 2, 1), grid.Rows(3).Cells(9).Value)

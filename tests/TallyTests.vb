@@ -80,12 +80,35 @@ Public Class TallyTests
     End Sub
 
     <Fact>
+    Public Sub AWeekOver50ACancelOrAnUnreadableYearSavesNothing()
+        Ui.Run(Sub()
+                   OpenWithWeek(Sub() WriteYear(Function(k, a, c) 1))
+                   Dim year As String = File.ReadAllText(AllData)
+                   Form16.TextBox1.Text = "60"
+                   Form16.Button1.PerformClick()
+                   Assert.Contains("1～50の数字を入力してください。", Ui.Messages)
+                   Form16.TextBox1.Text = "3"
+                   Form16.Button1.PerformClick()   'the save dialog is cancelled
+                   Form16.TextBox2.Text = "12345"
+                   Form16.Button7.PerformClick()   'and so is the reset's
+                   Assert.Equal(year, File.ReadAllText(AllData))
+                   File.WriteAllText(AllData, "2026/04/01 08:00:00,1,2,")
+                   Ui.Answers.Enqueue(Path.GetFullPath(AllData))
+                   Form16.Button1.PerformClick()
+                   Assert.Equal("2026/04/01 08:00:00,1,2,", File.ReadAllText(AllData))
+               End Sub)
+    End Sub
+
+    <Fact>
     Public Sub HiddenPanelCopiesPastesStoresAndResetsTheYear()
         Ui.Run(Sub()
                    OpenWithWeek(Sub() WriteYear(Function(k, a, c) 1))
                    Form16.TextBox2.Text = "12345"
                    Assert.True(Form16.GroupBox3.Visible)
                    Mouse.Drag(Form16.DataGridView1, 3, 2, 4, 3)
+                   Dim place As Point = Form16.GroupBox6.Location
+                   Mouse.Drag(Form16.DataGridView1, 4, 3, 3, 2)   'the same cells, drawn up and left
+                   Assert.Equal(place, Form16.GroupBox6.Location)
                    Form16.TextBox4.Text = "9"
                    Form16.Button5.PerformClick()
                    Assert.Equal("9", Cell(4, 3))
