@@ -84,6 +84,10 @@ Partial Public Class Form1
 
         Catch ex As System.Exception
             MessageBox.Show("エラー: " & ex.Message)
+            ' A failed copy closes the windows but does not report completion; Finally still runs.
+            Form8.Close()
+            Form24.Close()
+            Return
 
         Finally
             ' すべてのCOMオブジェクトを安全に解放
@@ -154,9 +158,13 @@ Partial Public Class Form1
         sfd1.FileName = folderPath & "PrintdataBackup01.txt"
         sfd1.InitialDirectory = folderPath
         sfd1.Title = "保存するファイルを選択してください"
+        sfd1.RestoreDirectory = True
 
         If sfd1.ShowDialog() = DialogResult.OK Then
 
+        Else
+            Form8.Close()
+            Exit Sub
         End If
         '2.保存ダイアログでユーザーが選択したファイル名でStreamWriterを開く
         Try
@@ -206,6 +214,8 @@ Partial Public Class Form1
         Catch ex As Exception
 
             MessageBox.Show(ex.Message, "保存できませんでした。")
+        Finally
+            If StreamWriter1 IsNot Nothing Then StreamWriter1.Close()
         End Try
         Form8.Close()
 
@@ -729,8 +739,9 @@ Partial Public Class Form1
     End Sub
 
     Private Sub Button40_Click(sender As Object, e As EventArgs) Handles Button40.Click
-        ' TextBox2 must hold an integer from 1 to num.
-        If Integer.Parse(TextBox2.Text) > num Or Integer.Parse(TextBox2.Text) < 1 Then
+        ' TextBox2 must hold an integer from 1 to num. Val gives 0 for an empty box, so an empty
+        ' box gets the range message.
+        If Val(TextBox2.Text) > num Or Val(TextBox2.Text) < 1 Then
             MessageBox.Show("入力値は1以上、" & num & "以下にしてください。")
             Exit Sub
         End If

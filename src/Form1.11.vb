@@ -3,10 +3,10 @@ Partial Public Class Form1
 
     Private Sub Button41_Click(sender As Object, e As EventArgs) Handles Button41.Click
         ' num is the upper bound for TextBox4. TextBox3 is capped at 35 because there are 35
-        ' slots.
-        If Integer.Parse(TextBox4.Text) > num Or Integer.Parse(TextBox4.Text) < 1 Then
+        ' slots. Val gives 0 for an empty box, so an empty box gets the range message.
+        If Val(TextBox4.Text) > num Or Val(TextBox4.Text) < 1 Then
             MessageBox.Show("入力値は1以上、" & num & "以下にしてください。")
-        ElseIf Integer.Parse(TextBox3.Text) > 35 Or Integer.Parse(TextBox3.Text) < 1 Then
+        ElseIf Val(TextBox3.Text) > 35 Or Val(TextBox3.Text) < 1 Then
             MessageBox.Show("入力値は1以上、35以下にしてください。")
         Else
             If Form4.Visible = True Then
@@ -284,10 +284,10 @@ Partial Public Class Form1
                                             Changetwo(y, yyy, erasenumber2(bc))
                                             簡易重複数()
                                             hdpu2 = phtd + phsd
-                                            ' When the total fell by more than num1, Changetwo is
+                                            ' When the total rose by more than num1, Changetwo is
                                             ' called again with the two slots reversed. Otherwise
                                             ' the new total becomes the baseline.
-                                            If hdpu - hdpu2 > num1 Then
+                                            If hdpu2 - hdpu > num1 Then
                                                 Changetwo(erasenumber2(bc), yyy, y)
                                             Else
                                                 hdpu = hdpu2
@@ -368,8 +368,8 @@ Partial Public Class Form1
                                     Next
                                     For zzz = 1 To 5
                                         erasenumber = 0
-                                        tes = 0
                                         Do
+                                            tes = 0
                                             ' CInt rounds, so this gives a day from 1 to 5, and 1
                                             ' and 5 come up about half as often as the others.
                                             rnd01 = CInt(Rnd() * 4) + 1
@@ -379,16 +379,16 @@ Partial Public Class Form1
                                                 End If
                                             Next
                                             erasenumber = erasenumber + 1
-                                        Loop Until tes = 0 Or erasenumber < 10
+                                        Loop Until tes = 0 Or erasenumber > 10
                                         erasenumber2(zzz) = rnd01
                                         For wzeh = 1 To 6
                                             rnd3(wzeh) = 0
                                         Next
-                                        n = 0
                                         For lol = 1 To 6
-                                            tes = 0
+                                            n = 0
                                             erasenumber = 0
                                             Do
+                                                tes = 0
                                                 ' The candidate period is from 1 to 6, so period 7
                                                 ' is never chosen as a target.
                                                 rnd02 = CInt(Rnd() * 5) + 1
@@ -398,7 +398,7 @@ Partial Public Class Form1
                                                     End If
                                                 Next
                                                 erasenumber = erasenumber + 1
-                                            Loop Until tes = 0 Or erasenumber < 10
+                                            Loop Until tes = 0 Or erasenumber > 10
                                             rnd3(lol) = rnd02
                                             For hoh = 1 To 24
                                                 If teachersumrank(tfl) = cellteach1((erasenumber2(zzz) - 1) * 7 + rnd3(lol), hoh) Then
@@ -427,6 +427,7 @@ Partial Public Class Form1
                                                     If nnn = 0 Then
                                                         Changetwo((ck1 - 1) * 7 + ck2, ck4, (erasenumber2(zzz) - 1) * 7 + rnd3(lol))
                                                         bm = 1
+                                                        Exit For
                                                     End If
                                                 End If
                                             End If

@@ -135,11 +135,11 @@ Partial Public Class Form1
                                                 Call Changetwo(tt, tb1, random(x))
                                                 簡易重複数()
                                                 t = CInt(phtd + phsd)
-                                                ' Keeps the trial swap unless the sum fell from cmr
-                                                ' by more than tr, and a rise is always kept. With
-                                                ' cmr = 50 and tr = 2, t = 47 is undone, while t =
-                                                ' 48 or t = 53 is kept and becomes the new cmr.
-                                                If cmr - t > tr Then
+                                                ' Keeps the trial swap unless the sum rose from cmr
+                                                ' by more than tr, and a fall is always kept. With
+                                                ' cmr = 50 and tr = 2, t = 53 is undone, while t =
+                                                ' 52 or t = 47 is kept and becomes the new cmr.
+                                                If t - cmr > tr Then
                                                     Call Changetwo(random(x), tb1, tt)
                                                 Else
                                                     cmr = t
@@ -230,8 +230,8 @@ Partial Public Class Form1
                                         t8 = 1
                                         Do
                                             t7 = 0
-                                            x9 = 0
                                             Do
+                                                x9 = 0
                                                 ' CInt rounds to the nearest integer, so Rnd() * 4
                                                 ' gives 0 to 4 and hh runs 1 to 5. The end values 1
                                                 ' and 5 come up about half as often as the others.
@@ -244,19 +244,19 @@ Partial Public Class Form1
                                                     x0 = x0 + 1
                                                 Loop Until x0 = 6
                                                 t7 = t7 + 1
-                                            Loop Until x9 = 0 Or t7 < 10
+                                            Loop Until x9 = 0 Or t7 > 10
                                             random(t8) = hh
                                             t9 = 1
                                             Do
                                                 random2(t9) = 0
                                                 t9 = t9 + 1
                                             Loop Until t9 = 7
-                                            hu = 0
                                             y = 1
                                             Do
-                                                sru = 0
+                                                hu = 0
                                                 t7 = 0
                                                 Do
+                                                    sru = 0
                                                     ' Rnd() * 5 rounds to 0 to 5, so hh is a position 1
                                                     ' to 6 within the block. Position 7 is never drawn.
                                                     hh = CInt(Rnd() * 5) + 1
@@ -268,7 +268,7 @@ Partial Public Class Form1
                                                         x0 = x0 + 1
                                                     Loop Until x0 = 7
                                                     t7 = t7 + 1
-                                                Loop Until sru = 0 Or t7 < 10
+                                                Loop Until sru = 0 Or t7 > 10
                                                 random2(y) = hh
                                                 x0 = 1
                                                 Do
@@ -305,15 +305,15 @@ Partial Public Class Form1
                                                         If cnt = 0 Then
                                                             Call Changetwo((n - 1) * 7 + va, vd, (random(t8) - 1) * 7 + random2(y))
                                                             x8 = 1
+                                                            Exit Do
                                                         End If
                                                     End If
                                                 End If
                                                 y = y + 1
                                             Loop Until y > 6
                                             If x8 = 1 Then
-                                                ' After the y loop has tried every position of a
-                                                ' block, this leaves the block loop once any swap
-                                                ' was made there, so the remaining blocks are not
+                                                ' A swap leaves the y loop at once, and this leaves
+                                                ' the block loop, so the remaining blocks are not
                                                 ' tried.
                                                 Exit Do
                                             End If
@@ -413,9 +413,9 @@ Partial Public Class Form1
                                                 random2(t9) = 0
                                                 t9 = t9 + 1
                                             Loop Until t9 = 7
-                                            x9 = 0
                                             y = 1
                                             Do
+                                                x9 = 0
                                                 t7 = 0
                                                 ' y advances only on an unseen draw, so random2(1)
                                                 ' to random2(6) become a shuffle of positions 1 to
@@ -465,6 +465,7 @@ Partial Public Class Form1
                                                             If cnt = 0 Then
                                                                 Call Changetwo((hh - 1) * 7 + ho, ns, (random(t8) - 1) * 7 + random2(y))
                                                                 x8 = 1
+                                                                Exit Do
                                                             End If
                                                         End If
                                                     End If

@@ -13,11 +13,12 @@ Partial Public Class Form1
         Dim i_d, j_d As Integer
 
         ' Rows are periods, five days of seven (35); columns are the 24 classes. A pair of classes
-        ' sharing teacher1 in one period counts as a conflict.
+        ' sharing teacher1 in one period counts as a conflict unless either cell is fixed, "×",
+        ' "集", "行" or one of bcontd(1) to bcontd(6).
         For i1_d = 1 To 35
                 For i_d = 1 To 24
                     For j_d = i_d + 1 To 24
-                        If cellteach1(i1_d, i_d) = cellteach1(i1_d, j_d) And cellvalue(i1_d, i_d) <> "×" And cellvalue(i1_d, i_d) <> bcontd(4) And cellvalue(i1_d, i_d) <> bcontd(1) And cellvalue(i1_d, i_d) <> bcontd(2) And cellvalue(i1_d, i_d) <> bcontd(3) And cellvalue(i1_d, i_d) <> "集" And cellvalue(i1_d, i_d) <> bcontd(5) And cellcolor(i1_d, i_d) <> 3 And cellcolor(i1_d, j_d) <> 3 And cellvalue(i1_d, j_d) <> "×" And cellvalue(i1_d, j_d) <> bcontd(4) And cellvalue(i1_d, j_d) <> bcontd(1) And cellvalue(i1_d, j_d) <> bcontd(5) And cellvalue(i1_d, j_d) <> bcontd(6) And cellvalue(i1_d, i_d) <> "行" Then
+                        If cellteach1(i1_d, i_d) = cellteach1(i1_d, j_d) And cellvalue(i1_d, i_d) <> "×" And cellvalue(i1_d, i_d) <> bcontd(4) And cellvalue(i1_d, i_d) <> bcontd(1) And cellvalue(i1_d, i_d) <> bcontd(2) And cellvalue(i1_d, i_d) <> bcontd(3) And cellvalue(i1_d, i_d) <> "集" And cellvalue(i1_d, i_d) <> bcontd(5) And cellvalue(i1_d, i_d) <> bcontd(6) And cellcolor(i1_d, i_d) <> 3 And cellcolor(i1_d, j_d) <> 3 And cellvalue(i1_d, j_d) <> "×" And cellvalue(i1_d, j_d) <> bcontd(4) And cellvalue(i1_d, j_d) <> bcontd(1) And cellvalue(i1_d, j_d) <> bcontd(2) And cellvalue(i1_d, j_d) <> bcontd(3) And cellvalue(i1_d, j_d) <> "集" And cellvalue(i1_d, j_d) <> bcontd(5) And cellvalue(i1_d, j_d) <> bcontd(6) And cellvalue(i1_d, i_d) <> "行" And cellvalue(i1_d, j_d) <> "行" Then
                             phtd = phtd + 1
                             ' This leaves only the inner loop, so each class adds at most one, but
                             ' a teacher in three classes of one period still adds two.

@@ -457,11 +457,14 @@ Partial Public Class Form1
         'ダイアログタイトルを指定します
         desktopDialog.Title = "保存するファイルを選択してください"
 
+        desktopDialog.RestoreDirectory = True
+
         'ダイアログを表示します
         Dim rst = desktopDialog.ShowDialog()
 
         If rst = DialogResult.OK Then
         Else
+            Exit Sub
         End If
 
         ' overwrite is passed as StreamWriter's append flag, so False replaces an existing file
@@ -507,6 +510,8 @@ Partial Public Class Form1
 
         Catch ex As Exception
             MessageBox.Show(ex.Message, "保存できませんでした。")
+        Finally
+            If writeFile IsNot Nothing Then writeFile.Close()
         End Try
 
     End Sub
@@ -583,6 +588,8 @@ Partial Public Class Form1
 
         Catch ex As Exception
             MessageBox.Show(ex.Message, "保存できませんでした。")
+        Finally
+            If writeFile IsNot Nothing Then writeFile.Close()
         End Try
 
     End Sub
@@ -614,11 +621,14 @@ Partial Public Class Form1
         'ダイアログタイトルを指定します
         自動保存Dialog.Title = "開くファイルを選択してください"
 
+        自動保存Dialog.RestoreDirectory = True
+
         'ダイアログを表示します
         Dim rst = 自動保存Dialog.ShowDialog()
 
         If rst = DialogResult.OK Then
         Else
+            Exit Sub
         End If
 
         ' An empty file makes ReadLine return Nothing, so Split raises and the Catch reports it.
@@ -728,11 +738,14 @@ Partial Public Class Form1
         'ダイアログタイトルを指定します
         ExcelCSV.Title = "開くファイルを選択してください"
 
+        ExcelCSV.RestoreDirectory = True
+
         'ダイアログを表示します
         Dim rst = ExcelCSV.ShowDialog()
 
         If rst = DialogResult.OK Then
         Else
+            Exit Sub
         End If
 
         Try

@@ -282,11 +282,11 @@ Partial Public Class Form1
                 Dim dgv As DataGridView = DirectCast(Me.DataGridView1, DataGridView)
                 Dim c As DataGridViewCell
                 dgv.Rows(i + 1).Cells(ii + 1).Value = cellsubject(ii, i)
-                For iii = i + 1 To 23
+                For iii = i + 1 To 24
                     ' Yellow marks a teacher of this class who appears as either teacher of a
                     ' later class in the same slot. The pair is skipped when this class's cell is
-                    ' fixed.
-                    If cellteach1(ii, i) = cellteach1(ii, iii) Or cellteach1(ii, i) = cellteach2(ii, iii) Then
+                    ' fixed, and "×" (no lesson) is no teacher.
+                    If cellteach1(ii, i) <> "×" And (cellteach1(ii, i) = cellteach1(ii, iii) Or cellteach1(ii, i) = cellteach2(ii, iii)) Or cellteach2(ii, i) <> "×" And (cellteach2(ii, i) = cellteach1(ii, iii) Or cellteach2(ii, i) = cellteach2(ii, iii)) Then
                         If cellcolor(ii, i) <> 3 Then
                             c = dgv.Rows(i + 1).Cells(ii + 1)
                             c.Style.BackColor = Color.Yellow
@@ -460,6 +460,7 @@ Partial Public Class Form1
                             c.Style.BackColor = Color.Yellow
 
                         Else
+                            misssu = misssu + 1
                             Exit For
                         End If
                     End If
@@ -485,6 +486,7 @@ Partial Public Class Form1
                             c.Style.BackColor = Color.Yellow
 
                         Else
+                            misssu = misssu + 1
                             Exit For
                         End If
                     End If
@@ -509,6 +511,7 @@ Partial Public Class Form1
                             c = dgv.Rows(j + 1).Cells(i + 1)
                             c.Style.BackColor = Color.Yellow
                         Else
+                            misssu = misssu + 1
                             Exit For
                         End If
                     End If

@@ -18,9 +18,10 @@ Partial Public Class Form1
         For line = 1 To 24 'line 行
             For pcik = 1 To 35 'pcik 列
                 Dim plus As Integer
-                ' plus starts after line, so each class pair is compared once per period.
-                For plus = line + 1 To 23
-                    If cellteach1(pcik, line) = cellteach1(pcik, plus) Or cellteach1(pcik, line) = cellteach2(pcik, plus) Then
+                ' plus starts after line, so each class pair is compared once per period. "×" (no
+                ' lesson) is no teacher.
+                For plus = line + 1 To 24
+                    If cellteach1(pcik, line) <> "×" And (cellteach1(pcik, line) = cellteach1(pcik, plus) Or cellteach1(pcik, line) = cellteach2(pcik, plus)) Then
                         ' Only the first class's fixed flag is checked. A fixed cell in row plus
                         ' is still marked when paired with an unfixed row above it.
                         If cellcolor(pcik, line) <> 3 Then
@@ -112,8 +113,8 @@ Partial Public Class Form1
         For line = 1 To 24 'line 行
             For pcik = 1 To 35 'pcik 列
                 Dim plus As Integer
-                For plus = line + 1 To 23
-                    If cellteach1(pcik, line) = cellteach1(pcik, plus) Or cellteach1(pcik, line) = cellteach2(pcik, plus) Then
+                For plus = line + 1 To 24
+                    If cellteach1(pcik, line) <> "×" And (cellteach1(pcik, line) = cellteach1(pcik, plus) Or cellteach1(pcik, line) = cellteach2(pcik, plus)) Then
                         If cellcolor(pcik, line) <> 3 Then
                             DataGridView1.Rows(line + 1).Cells(pcik + 1).Style.BackColor = Color.Yellow
                             DataGridView1.Rows(plus + 1).Cells(pcik + 1).Style.BackColor = Color.Yellow '重複させる色のコード
@@ -412,7 +413,7 @@ Partial Public Class Form1
                                             Next
                                             '交換相手の科目
                                             tno2 = 0
-                                            For ji = 1 To 45
+                                            For ji = 1 To num
                                                 If cellteach1(time + (k - 1) * 7, i) = teachername(ji) Then
                                                     tno2 = ji
                                                     Exit For

@@ -57,6 +57,9 @@ Partial Public Class Form1
                                     '交換しても同じ己がなければ交換
 
                                     For i7 = 1 To 7
+                                        ' Stops trying further targets after a swap has been made
+                                        ' for this day.
+                                        If Bre1 = 1 Then Exit For
                                         '欠席していないか調べる
                                         Dim absenumber1 As Integer = 0
                                         ' absenumber1 is the index of the moving lesson's first
@@ -121,15 +124,16 @@ Partial Public Class Form1
                                                 'cellteach交換後ヲ判断シ
                                                 For j5 = 1 To 24
                                                     ' These teacher checks look along the row of period
-                                                    ' i3 on the source day. They cover both teacher
-                                                    ' slots and the slot-1 against slot-2 crossing.
-                                                    If cellteach1((i2 - 1) * 7 + i3, j5) = cellteach1((i6 - 1) * 7 + i7, j3) Then
+                                                    ' j4 on the source day, where the target lesson
+                                                    ' goes. They cover both teacher slots and the
+                                                    ' slot-1 against slot-2 crossing.
+                                                    If cellteach1((i2 - 1) * 7 + j4, j5) = cellteach1((i6 - 1) * 7 + i7, j3) Then
                                                         Koma = Koma + 1
                                                     End If
-                                                    If cellteach2((i2 - 1) * 7 + i3, j5) = cellteach2((i6 - 1) * 7 + i7, j3) Then
+                                                    If cellteach2((i2 - 1) * 7 + j4, j5) = cellteach2((i6 - 1) * 7 + i7, j3) Then
                                                         Koma = Koma + 1
                                                     End If
-                                                    If cellteach1((i2 - 1) * 7 + i3, j5) = cellteach2((i6 - 1) * 7 + i7, j3) Then
+                                                    If cellteach1((i2 - 1) * 7 + j4, j5) = cellteach2((i6 - 1) * 7 + i7, j3) Then
                                                         Koma = Koma + 1
                                                     End If
                                                 Next
@@ -258,6 +262,7 @@ Partial Public Class Form1
                                             And cellcolor((i4 - 1) * 7 + i6, i3) <> 3 _
                                             And cellabsence((i4 - 1) * 7 + i6, absenumber1) <> "×" _
                                             And cellvalue((i4 - 1) * 7 + i6, i3) <> "×" _
+                                            And cellvalue((i4 - 1) * 7 + i6, i3) <> "集" _
                                             And cellvalue((i4 - 1) * 7 + i6, i3) <> bcontd(2) _
                                             And cellvalue((i4 - 1) * 7 + i6, i3) <> bcontd(1) _
                                             And cellvalue((i4 - 1) * 7 + i6, i3) <> bcontd(3) _
@@ -273,8 +278,9 @@ Partial Public Class Form1
                                             For i7 = 1 To 7
                                                 ' The target lesson's subject already occurs on the
                                                 ' source day in column i3, so moving it there would
-                                                ' create a duplicate subject.
-                                                If cellvalue((i4 - 1) * 7 + i6, i3) = cellvalue((i2 - 1) * 7 + i7, i3) Then
+                                                ' create a duplicate subject. A target on the source
+                                                ' day only changes places within it.
+                                                If cellvalue((i4 - 1) * 7 + i6, i3) = cellvalue((i2 - 1) * 7 + i7, i3) And i4 <> i2 Then
                                                     Koma = Koma + 1
                                                 End If
 
@@ -285,6 +291,14 @@ Partial Public Class Form1
                                                     ' somewhere in the source row. That teacher would be
                                                     ' booked twice after the swap.
                                                     If cellteach1((i2 - 1) * 7 + j2, j6) = cellteach1((i4 - 1) * 7 + i6, i3) Then
+                                                        Koma = Koma + 1
+                                                    End If
+                                                Next
+
+                                                ' The moving lesson's first teacher already teaches
+                                                ' in the target row.
+                                                For j6 = 1 To 24
+                                                    If cellteach1((i4 - 1) * 7 + i6, j6) = cellteach1((i2 - 1) * 7 + j2, i3) Then
                                                         Koma = Koma + 1
                                                     End If
                                                 Next
@@ -302,9 +316,10 @@ Partial Public Class Form1
                                                     End If
                                                 Next
 
-                                                ' Swap only while no conflict is counted and the
-                                                ' target does not have cellcolor 3.
-                                                If Koma = 0 And cellcolor((i4 - 1) * 7 + i6, i3) <> 3 Then
+                                                ' Swap only once all seven periods are counted, with
+                                                ' no conflict, and the target does not have cellcolor
+                                                ' 3.
+                                                If i7 = 7 And Koma = 0 And cellcolor((i4 - 1) * 7 + i6, i3) <> 3 Then
                                                     '交換条件がそろっている
 
                                                     Call Changetwo((i2 - 1) * 7 + j2, i3, (i4 - 1) * 7 + i6)
@@ -395,6 +410,7 @@ Partial Public Class Form1
                                             And cellcolor((i4 - 1) * 7 + i6, i3) <> 3 _
                                             And cellabsence((i4 - 1) * 7 + i6, absenumber1) <> "×" _
                                             And cellvalue((i4 - 1) * 7 + i6, i3) <> "×" _
+                                            And cellvalue((i4 - 1) * 7 + i6, i3) <> "集" _
                                             And cellvalue((i4 - 1) * 7 + i6, i3) <> bcontd(2) _
                                             And cellvalue((i4 - 1) * 7 + i6, i3) <> bcontd(1) _
                                             And cellvalue((i4 - 1) * 7 + i6, i3) <> bcontd(3) _
@@ -406,7 +422,7 @@ Partial Public Class Form1
 
                                             '交換先の教科が最初の教科と同じか
                                             For i7 = 1 To 7
-                                                If cellvalue((i4 - 1) * 7 + i6, i3) = cellvalue((i2 - 1) * 7 + i7, i3) Then
+                                                If cellvalue((i4 - 1) * 7 + i6, i3) = cellvalue((i2 - 1) * 7 + i7, i3) And i4 <> i2 Then
                                                     Koma = Koma + 1
                                                 End If
 
@@ -414,6 +430,14 @@ Partial Public Class Form1
                                                 '交換先の教師が交換元の曜日にいるか
                                                 For j6 = 1 To 24
                                                     If cellteach1((i2 - 1) * 7 + j2, j6) = cellteach1((i4 - 1) * 7 + i6, i3) Then
+                                                        Koma = Koma + 1
+                                                    End If
+                                                Next
+
+                                                ' The moving lesson's first teacher already teaches
+                                                ' in the target row.
+                                                For j6 = 1 To 24
+                                                    If cellteach1((i4 - 1) * 7 + i6, j6) = cellteach1((i2 - 1) * 7 + j2, i3) Then
                                                         Koma = Koma + 1
                                                     End If
                                                 Next
@@ -429,7 +453,7 @@ Partial Public Class Form1
                                                     End If
                                                 Next
 
-                                                If Koma = 0 And cellcolor((i4 - 1) * 7 + i6, i3) <> 3 Then
+                                                If i7 = 7 And Koma = 0 And cellcolor((i4 - 1) * 7 + i6, i3) <> 3 Then
                                                     '交換条件がそろっている
 
                                                     Call Changetwo((i2 - 1) * 7 + j2, i3, (i4 - 1) * 7 + i6)
@@ -520,6 +544,7 @@ Partial Public Class Form1
                                             And cellcolor((i4 - 1) * 7 + i6, i3) <> 3 _
                                             And cellabsence((i4 - 1) * 7 + i6, absenumber1) <> "×" _
                                             And cellvalue((i4 - 1) * 7 + i6, i3) <> "×" _
+                                            And cellvalue((i4 - 1) * 7 + i6, i3) <> "集" _
                                             And cellvalue((i4 - 1) * 7 + i6, i3) <> bcontd(2) _
                                             And cellvalue((i4 - 1) * 7 + i6, i3) <> bcontd(1) _
                                             And cellvalue((i4 - 1) * 7 + i6, i3) <> bcontd(3) _
@@ -531,7 +556,7 @@ Partial Public Class Form1
 
                                             '交換先の教科が最初の教科と同じか
                                             For i7 = 1 To 7
-                                                If cellvalue((i4 - 1) * 7 + i6, i3) = cellvalue((i2 - 1) * 7 + i7, i3) Then
+                                                If cellvalue((i4 - 1) * 7 + i6, i3) = cellvalue((i2 - 1) * 7 + i7, i3) And i4 <> i2 Then
                                                     Koma = Koma + 1
                                                 End If
 
@@ -539,6 +564,14 @@ Partial Public Class Form1
                                                 '交換先の教師が交換元の曜日にいるか
                                                 For j6 = 1 To 24
                                                     If cellteach1((i2 - 1) * 7 + j2, j6) = cellteach1((i4 - 1) * 7 + i6, i3) Then
+                                                        Koma = Koma + 1
+                                                    End If
+                                                Next
+
+                                                ' The moving lesson's first teacher already teaches
+                                                ' in the target row.
+                                                For j6 = 1 To 24
+                                                    If cellteach1((i4 - 1) * 7 + i6, j6) = cellteach1((i2 - 1) * 7 + j2, i3) Then
                                                         Koma = Koma + 1
                                                     End If
                                                 Next
@@ -554,7 +587,7 @@ Partial Public Class Form1
                                                     End If
                                                 Next
 
-                                                If Koma = 0 And cellcolor((i4 - 1) * 7 + i6, i3) <> 3 Then
+                                                If i7 = 7 And Koma = 0 And cellcolor((i4 - 1) * 7 + i6, i3) <> 3 Then
                                                     '交換条件がそろっている
 
                                                     Call Changetwo((i2 - 1) * 7 + j2, i3, (i4 - 1) * 7 + i6)

@@ -69,18 +69,19 @@ Partial Public Class Form1
 
                                         ' VB And does not short-circuit, so every index here is
                                         ' evaluated even after an earlier test fails. The target
-                                        ' must hold a different value, must not be colour 3, "×"
-                                        ' or any bcontd(1 To 6), and teacher d must not be marked
-                                        ' "×" in either row.
-                                        If cellvalue((i2 - 1) * 7 + j2, i) <> cellvalue((i22 - 1) * 7 + j22, i) And cellcolor((i22 - 1) * 7 + j22, i) <> 3 And cellabsence((i22 - 1) * 7 + j22, d) <> "×" And cellvalue((i22 - 1) * 7 + j22, i) <> "×" And cellvalue((i22 - 1) * 7 + j22, i) <> bcontd(2) And cellvalue((i22 - 1) * 7 + j22, i) <> bcontd(1) And cellvalue((i22 - 1) * 7 + j22, i) <> bcontd(3) And cellvalue((i22 - 1) * 7 + j22, i) <> bcontd(4) And cellvalue((i22 - 1) * 7 + j22, i) <> bcontd(5) And cellvalue((i22 - 1) * 7 + j22, i) <> bcontd(6) And cellabsence((i2 - 1) * 7 + j2, d) <> "×" Then '時に既にあるかの確認！
+                                        ' must hold a different value, must not be colour 3, "×",
+                                        ' "集" or any bcontd(1 To 6), and teacher d must not be
+                                        ' marked "×" in either row.
+                                        If cellvalue((i2 - 1) * 7 + j2, i) <> cellvalue((i22 - 1) * 7 + j22, i) And cellcolor((i22 - 1) * 7 + j22, i) <> 3 And cellabsence((i22 - 1) * 7 + j22, d) <> "×" And cellvalue((i22 - 1) * 7 + j22, i) <> "×" And cellvalue((i22 - 1) * 7 + j22, i) <> "集" And cellvalue((i22 - 1) * 7 + j22, i) <> bcontd(2) And cellvalue((i22 - 1) * 7 + j22, i) <> bcontd(1) And cellvalue((i22 - 1) * 7 + j22, i) <> bcontd(3) And cellvalue((i22 - 1) * 7 + j22, i) <> bcontd(4) And cellvalue((i22 - 1) * 7 + j22, i) <> bcontd(5) And cellvalue((i22 - 1) * 7 + j22, i) <> bcontd(6) And cellabsence((i2 - 1) * 7 + j2, d) <> "×" Then '時に既にあるかの確認！
                                             ' f6 counts reasons against the move and only grows
-                                            ' across the l2 loop. Once it is nonzero, no later l2
-                                            ' pass can move.
+                                            ' across the l2 loop. The move is decided at l2 = 7,
+                                            ' once every slot of the source block is counted.
                                             f6 = 0
                                             For l2 = 1 To 7
                                                 ' Counts a match when the target's value already
-                                                ' sits in column i of the source block at slot l2.
-                                                If cellvalue((i22 - 1) * 7 + j22, i) = cellvalue((i2 - 1) * 7 + l2, i) Then
+                                                ' sits in column i of the source block at slot l2. A
+                                                ' target in the source block only changes places.
+                                                If cellvalue((i22 - 1) * 7 + j22, i) = cellvalue((i2 - 1) * 7 + l2, i) And i22 <> i2 Then
                                                     f6 = f6 + 1
                                                 End If
 
@@ -105,9 +106,8 @@ Partial Public Class Form1
                                                 Next l
 
                                                 ' The colour test repeats the one at the condition
-                                                ' above, and the move is decided on the count so
-                                                ' far.
-                                                If f6 = 0 And cellcolor((i22 - 1) * 7 + j22, i) <> 3 Then
+                                                ' above, and the move is decided on the full count.
+                                                If l2 = 7 And f6 = 0 And cellcolor((i22 - 1) * 7 + j22, i) <> 3 Then
 
                                                     Changetwo((i2 - 1) * 7 + j2, i, (i22 - 1) * 7 + j22)
 
@@ -182,10 +182,10 @@ Partial Public Class Form1
                                             End If
                                         Next k22 'eiの時に
 
-                                        If cellvalue((i2 - 1) * 7 + j2, i) <> cellvalue((i22 - 1) * 7 + j22, i) And cellcolor((i22 - 1) * 7 + j22, i) <> 3 And cellabsence((i22 - 1) * 7 + j22, d) <> "×" And cellvalue((i22 - 1) * 7 + j22, i) <> "×" And cellvalue((i22 - 1) * 7 + j22, i) <> bcontd(2) And cellvalue((i22 - 1) * 7 + j22, i) <> bcontd(1) And cellvalue((i22 - 1) * 7 + j22, i) <> bcontd(3) And cellvalue((i22 - 1) * 7 + j22, i) <> bcontd(4) And cellvalue((i22 - 1) * 7 + j22, i) <> bcontd(5) And cellvalue((i22 - 1) * 7 + j22, i) <> bcontd(6) And cellabsence((i2 - 1) * 7 + j2, d) <> "×" Then '時に既にあるかの確認！
+                                        If cellvalue((i2 - 1) * 7 + j2, i) <> cellvalue((i22 - 1) * 7 + j22, i) And cellcolor((i22 - 1) * 7 + j22, i) <> 3 And cellabsence((i22 - 1) * 7 + j22, d) <> "×" And cellvalue((i22 - 1) * 7 + j22, i) <> "×" And cellvalue((i22 - 1) * 7 + j22, i) <> "集" And cellvalue((i22 - 1) * 7 + j22, i) <> bcontd(2) And cellvalue((i22 - 1) * 7 + j22, i) <> bcontd(1) And cellvalue((i22 - 1) * 7 + j22, i) <> bcontd(3) And cellvalue((i22 - 1) * 7 + j22, i) <> bcontd(4) And cellvalue((i22 - 1) * 7 + j22, i) <> bcontd(5) And cellvalue((i22 - 1) * 7 + j22, i) <> bcontd(6) And cellabsence((i2 - 1) * 7 + j2, d) <> "×" Then '時に既にあるかの確認！
                                             f6 = 0
                                             For l2 = 1 To 7
-                                                If cellvalue((i22 - 1) * 7 + j22, i) = cellvalue((i2 - 1) * 7 + l2, i) Then
+                                                If cellvalue((i22 - 1) * 7 + j22, i) = cellvalue((i2 - 1) * 7 + l2, i) And i22 <> i2 Then
                                                     f6 = f6 + 1
                                                 End If
 
@@ -205,7 +205,7 @@ Partial Public Class Form1
                                                     End If
                                                 Next l
 
-                                                If f6 = 0 And cellcolor((i22 - 1) * 7 + j22, i) <> 3 Then
+                                                If l2 = 7 And f6 = 0 And cellcolor((i22 - 1) * 7 + j22, i) <> 3 Then
 
                                                     Changetwo((i2 - 1) * 7 + j2, i, (i22 - 1) * 7 + j22)
 
@@ -276,10 +276,10 @@ Partial Public Class Form1
                                             End If
                                         Next k22 'eiの時に
 
-                                        If cellvalue((i2 - 1) * 7 + j2, i) <> cellvalue((i22 - 1) * 7 + j22, i) And cellcolor((i22 - 1) * 7 + j22, i) <> 3 And cellabsence((i22 - 1) * 7 + j22, d) <> "×" And cellvalue((i22 - 1) * 7 + j22, i) <> "×" And cellvalue((i22 - 1) * 7 + j22, i) <> bcontd(2) And cellvalue((i22 - 1) * 7 + j22, i) <> bcontd(1) And cellvalue((i22 - 1) * 7 + j22, i) <> bcontd(3) And cellvalue((i22 - 1) * 7 + j22, i) <> bcontd(4) And cellvalue((i22 - 1) * 7 + j22, i) <> bcontd(5) And cellvalue((i22 - 1) * 7 + j22, i) <> bcontd(6) And cellabsence((i2 - 1) * 7 + j2, d) <> "×" Then '時に既にあるかの確認！
+                                        If cellvalue((i2 - 1) * 7 + j2, i) <> cellvalue((i22 - 1) * 7 + j22, i) And cellcolor((i22 - 1) * 7 + j22, i) <> 3 And cellabsence((i22 - 1) * 7 + j22, d) <> "×" And cellvalue((i22 - 1) * 7 + j22, i) <> "×" And cellvalue((i22 - 1) * 7 + j22, i) <> "集" And cellvalue((i22 - 1) * 7 + j22, i) <> bcontd(2) And cellvalue((i22 - 1) * 7 + j22, i) <> bcontd(1) And cellvalue((i22 - 1) * 7 + j22, i) <> bcontd(3) And cellvalue((i22 - 1) * 7 + j22, i) <> bcontd(4) And cellvalue((i22 - 1) * 7 + j22, i) <> bcontd(5) And cellvalue((i22 - 1) * 7 + j22, i) <> bcontd(6) And cellabsence((i2 - 1) * 7 + j2, d) <> "×" Then '時に既にあるかの確認！
                                             f6 = 0
                                             For l2 = 1 To 7
-                                                If cellvalue((i22 - 1) * 7 + j22, i) = cellvalue((i2 - 1) * 7 + l2, i) Then
+                                                If cellvalue((i22 - 1) * 7 + j22, i) = cellvalue((i2 - 1) * 7 + l2, i) And i22 <> i2 Then
                                                     f6 = f6 + 1
                                                 End If
 
@@ -299,7 +299,7 @@ Partial Public Class Form1
                                                     End If
                                                 Next l
 
-                                                If f6 = 0 And cellcolor((i22 - 1) * 7 + j22, i) <> 3 Then
+                                                If l2 = 7 And f6 = 0 And cellcolor((i22 - 1) * 7 + j22, i) <> 3 Then
 
                                                     Changetwo((i2 - 1) * 7 + j2, i, (i22 - 1) * 7 + j22)
 
@@ -372,10 +372,10 @@ Partial Public Class Form1
                                             End If
                                         Next k22 'eiの時に
 
-                                        If cellvalue((i2 - 1) * 7 + j2, i) <> cellvalue((i22 - 1) * 7 + j22, i) And cellcolor((i22 - 1) * 7 + j22, i) <> 3 And cellabsence((i22 - 1) * 7 + j22, d) <> "×" And cellvalue((i22 - 1) * 7 + j22, i) <> "×" And cellvalue((i22 - 1) * 7 + j22, i) <> bcontd(2) And cellvalue((i22 - 1) * 7 + j22, i) <> bcontd(1) And cellvalue((i22 - 1) * 7 + j22, i) <> bcontd(3) And cellvalue((i22 - 1) * 7 + j22, i) <> bcontd(4) And cellvalue((i22 - 1) * 7 + j22, i) <> bcontd(5) And cellvalue((i22 - 1) * 7 + j22, i) <> bcontd(6) And cellabsence((i2 - 1) * 7 + j2, d) <> "×" Then '時に既にあるかの確認！
+                                        If cellvalue((i2 - 1) * 7 + j2, i) <> cellvalue((i22 - 1) * 7 + j22, i) And cellcolor((i22 - 1) * 7 + j22, i) <> 3 And cellabsence((i22 - 1) * 7 + j22, d) <> "×" And cellvalue((i22 - 1) * 7 + j22, i) <> "×" And cellvalue((i22 - 1) * 7 + j22, i) <> "集" And cellvalue((i22 - 1) * 7 + j22, i) <> bcontd(2) And cellvalue((i22 - 1) * 7 + j22, i) <> bcontd(1) And cellvalue((i22 - 1) * 7 + j22, i) <> bcontd(3) And cellvalue((i22 - 1) * 7 + j22, i) <> bcontd(4) And cellvalue((i22 - 1) * 7 + j22, i) <> bcontd(5) And cellvalue((i22 - 1) * 7 + j22, i) <> bcontd(6) And cellabsence((i2 - 1) * 7 + j2, d) <> "×" Then '時に既にあるかの確認！
                                             f6 = 0
                                             For l2 = 1 To 7
-                                                If cellvalue((i22 - 1) * 7 + j22, i) = cellvalue((i2 - 1) * 7 + l2, i) Then
+                                                If cellvalue((i22 - 1) * 7 + j22, i) = cellvalue((i2 - 1) * 7 + l2, i) And i22 <> i2 Then
                                                     f6 = f6 + 1
                                                 End If
 
@@ -397,7 +397,7 @@ Partial Public Class Form1
                                                     End If
                                                 Next l
 
-                                                If f6 = 0 And cellcolor((i22 - 1) * 7 + j22, i) <> 3 Then
+                                                If l2 = 7 And f6 = 0 And cellcolor((i22 - 1) * 7 + j22, i) <> 3 Then
 
                                                     Changetwo((i2 - 1) * 7 + j2, i, (i22 - 1) * 7 + j22)
 

@@ -78,20 +78,23 @@ Partial Public Class Form1
 
                                         teachnum2 = 0
                                         For bigin = 1 To num
-                                            If cellteach1((i - 1) * 7 + purp, j) = teachername(bigin) Then
+                                            If cellteach2((i - 1) * 7 + purp, j) = teachername(bigin) Then
                                                 teachnum2 = bigin
                                                 Exit For
                                             End If
                                         Next
 
                                         ' The target cell must hold a different subject and must
-                                        ' not be colour 3, "×" or bcontd(1) to bcontd(6). The
+                                        ' not be colour 3, "×", "集" or bcontd(1) to bcontd(6). The
                                         ' first teacher must not be absent in either the target
-                                        ' slot or the clash slot.
+                                        ' slot or the clash slot, nor the second teacher in the
+                                        ' target slot.
                                         If cellvalue((i - 1) * 7 + purp, j) <> cellvalue((say - 1) * 7 + purp2, j) _
                                         And cellcolor((say - 1) * 7 + purp2, j) <> 3 _
                                         And cellabsence((say - 1) * 7 + purp2, teachnum) <> "×" _
+                                        And cellabsence((say - 1) * 7 + purp2, teachnum2) <> "×" _
                                         And cellvalue((say - 1) * 7 + purp2, j) <> "×" _
+                                        And cellvalue((say - 1) * 7 + purp2, j) <> "集" _
                                         And cellvalue((say - 1) * 7 + purp2, j) <> bcontd(2) _
                                         And cellvalue((say - 1) * 7 + purp2, j) <> bcontd(1) _
                                         And cellvalue((say - 1) * 7 + purp2, j) <> bcontd(3) _
@@ -104,9 +107,10 @@ Partial Public Class Form1
                                             total2 = 0
                                             ' Adds 1 for each period k of day i where class j
                                             ' already has the target's subject, since that lesson
-                                            ' would land on day i.
+                                            ' would land on day i. A target on day i itself only
+                                            ' changes places within the day.
                                             For k = 7 To 1 Step -1
-                                                If cellvalue((say - 1) * 7 + purp2, j) = cellvalue((i - 1) * 7 + k, j) Then total2 = total2 + 1
+                                                If cellvalue((say - 1) * 7 + purp2, j) = cellvalue((i - 1) * 7 + k, j) And say <> i Then total2 = total2 + 1
                                                 ' Adds 1 for each class, column j included, whose
                                                 ' first teacher in the clash slot is the target's
                                                 ' first teacher.
@@ -125,7 +129,7 @@ Partial Public Class Form1
                                                     If cellteach1((i - 1) * 7 + purp, y) = cellteach2((say - 1) * 7 + purp2, j) Then total2 = total2 + 1
                                                 Next
 
-                                                If total2 = 0 And cellcolor((say - 1) * 7 + purp2, j) <> 3 Then
+                                                If k = 1 And total2 = 0 And cellcolor((say - 1) * 7 + purp2, j) <> 3 Then
                                                     ' Changetwo receives the clash slot, the class
                                                     ' column and the target slot, all for the same class
                                                     ' j.
@@ -193,7 +197,7 @@ Partial Public Class Form1
 
                                         teachnum2 = 0
                                         For bigin = 1 To num
-                                            If cellteach1((i - 1) * 7 + purp, j) = teachername(bigin) Then
+                                            If cellteach2((i - 1) * 7 + purp, j) = teachername(bigin) Then
                                                 teachnum2 = bigin
                                                 Exit For
                                             End If
@@ -202,7 +206,9 @@ Partial Public Class Form1
                                         If cellvalue((i - 1) * 7 + purp, j) <> cellvalue((say - 1) * 7 + purp2, j) _
                                         And cellcolor((say - 1) * 7 + purp2, j) <> 3 _
                                         And cellabsence((say - 1) * 7 + purp2, teachnum) <> "×" _
+                                        And cellabsence((say - 1) * 7 + purp2, teachnum2) <> "×" _
                                         And cellvalue((say - 1) * 7 + purp2, j) <> "×" _
+                                        And cellvalue((say - 1) * 7 + purp2, j) <> "集" _
                                         And cellvalue((say - 1) * 7 + purp2, j) <> bcontd(2) _
                                         And cellvalue((say - 1) * 7 + purp2, j) <> bcontd(1) _
                                         And cellvalue((say - 1) * 7 + purp2, j) <> bcontd(3) _
@@ -212,7 +218,7 @@ Partial Public Class Form1
                                         And cellabsence((i - 1) * 7 + purp, teachnum) <> "×" Then
                                             total2 = 0
                                             For k = 7 To 1 Step -1
-                                                If cellvalue((say - 1) * 7 + purp2, j) = cellvalue((i - 1) * 7 + k, j) Then total2 = total2 + 1
+                                                If cellvalue((say - 1) * 7 + purp2, j) = cellvalue((i - 1) * 7 + k, j) And say <> i Then total2 = total2 + 1
                                                 For y = 1 To 24
                                                     If cellteach1((i - 1) * 7 + purp, y) = cellteach1((say - 1) * 7 + purp2, j) Then total2 = total2 + 1
                                                 Next
@@ -224,7 +230,7 @@ Partial Public Class Form1
                                                     If cellteach1((i - 1) * 7 + purp, y) = cellteach2((say - 1) * 7 + purp2, j) Then total2 = total2 + 1
                                                 Next
 
-                                                If total2 = 0 And cellcolor((say - 1) * 7 + purp2, j) <> 3 Then
+                                                If k = 1 And total2 = 0 And cellcolor((say - 1) * 7 + purp2, j) <> 3 Then
                                                     Call Changetwo((i - 1) * 7 + purp, j, (say - 1) * 7 + purp2)
                                                     turn = 1
                                                     Exit For
@@ -288,7 +294,7 @@ Partial Public Class Form1
 
                                         teachnum2 = 0
                                         For bigin = 1 To num
-                                            If cellteach1((i - 1) * 7 + purp, j) = teachername(bigin) Then
+                                            If cellteach2((i - 1) * 7 + purp, j) = teachername(bigin) Then
                                                 teachnum2 = bigin
                                                 Exit For
                                             End If
@@ -297,7 +303,9 @@ Partial Public Class Form1
                                         If cellvalue((i - 1) * 7 + purp, j) <> cellvalue((say - 1) * 7 + purp2, j) _
                                         And cellcolor((say - 1) * 7 + purp2, j) <> 3 _
                                         And cellabsence((say - 1) * 7 + purp2, teachnum) <> "×" _
+                                        And cellabsence((say - 1) * 7 + purp2, teachnum2) <> "×" _
                                         And cellvalue((say - 1) * 7 + purp2, j) <> "×" _
+                                        And cellvalue((say - 1) * 7 + purp2, j) <> "集" _
                                         And cellvalue((say - 1) * 7 + purp2, j) <> bcontd(2) _
                                         And cellvalue((say - 1) * 7 + purp2, j) <> bcontd(1) _
                                         And cellvalue((say - 1) * 7 + purp2, j) <> bcontd(3) _
@@ -307,7 +315,7 @@ Partial Public Class Form1
                                         And cellabsence((i - 1) * 7 + purp, teachnum) <> "×" Then
                                             total2 = 0
                                             For k = 7 To 1 Step -1
-                                                If cellvalue((say - 1) * 7 + purp2, j) = cellvalue((i - 1) * 7 + k, j) Then total2 = total2 + 1
+                                                If cellvalue((say - 1) * 7 + purp2, j) = cellvalue((i - 1) * 7 + k, j) And say <> i Then total2 = total2 + 1
                                                 For y = 1 To 24
                                                     If cellteach1((i - 1) * 7 + purp, y) = cellteach1((say - 1) * 7 + purp2, j) Then total2 = total2 + 1
                                                 Next
@@ -319,7 +327,7 @@ Partial Public Class Form1
                                                     If cellteach1((i - 1) * 7 + purp, y) = cellteach2((say - 1) * 7 + purp2, j) Then total2 = total2 + 1
                                                 Next
 
-                                                If total2 = 0 And cellcolor((say - 1) * 7 + purp2, j) <> 3 Then
+                                                If k = 1 And total2 = 0 And cellcolor((say - 1) * 7 + purp2, j) <> 3 Then
                                                     Call Changetwo((i - 1) * 7 + purp, j, (say - 1) * 7 + purp2)
                                                     turn = 1
                                                     Exit For
@@ -383,7 +391,7 @@ Partial Public Class Form1
 
                                         teachnum2 = 0
                                         For bigin = 1 To num
-                                            If cellteach1((i - 1) * 7 + purp, j) = teachername(bigin) Then
+                                            If cellteach2((i - 1) * 7 + purp, j) = teachername(bigin) Then
                                                 teachnum2 = bigin
                                                 Exit For
                                             End If
@@ -392,7 +400,9 @@ Partial Public Class Form1
                                         If cellvalue((i - 1) * 7 + purp, j) <> cellvalue((say - 1) * 7 + purp2, j) _
                                         And cellcolor((say - 1) * 7 + purp2, j) <> 3 _
                                         And cellabsence((say - 1) * 7 + purp2, teachnum) <> "×" _
+                                        And cellabsence((say - 1) * 7 + purp2, teachnum2) <> "×" _
                                         And cellvalue((say - 1) * 7 + purp2, j) <> "×" _
+                                        And cellvalue((say - 1) * 7 + purp2, j) <> "集" _
                                         And cellvalue((say - 1) * 7 + purp2, j) <> bcontd(2) _
                                         And cellvalue((say - 1) * 7 + purp2, j) <> bcontd(1) _
                                         And cellvalue((say - 1) * 7 + purp2, j) <> bcontd(3) _
@@ -402,7 +412,7 @@ Partial Public Class Form1
                                         And cellabsence((i - 1) * 7 + purp, teachnum) <> "×" Then
                                             total2 = 0
                                             For k = 7 To 1 Step -1
-                                                If cellvalue((say - 1) * 7 + purp2, j) = cellvalue((i - 1) * 7 + k, j) Then total2 = total2 + 1
+                                                If cellvalue((say - 1) * 7 + purp2, j) = cellvalue((i - 1) * 7 + k, j) And say <> i Then total2 = total2 + 1
                                                 For y = 1 To 24
                                                     If cellteach1((i - 1) * 7 + purp, y) = cellteach1((say - 1) * 7 + purp2, j) Then total2 = total2 + 1
                                                 Next
@@ -414,7 +424,7 @@ Partial Public Class Form1
                                                     If cellteach1((i - 1) * 7 + purp, y) = cellteach2((say - 1) * 7 + purp2, j) Then total2 = total2 + 1
                                                 Next
 
-                                                If total2 = 0 And cellcolor((say - 1) * 7 + purp2, j) <> 3 Then
+                                                If k = 1 And total2 = 0 And cellcolor((say - 1) * 7 + purp2, j) <> 3 Then
                                                     Call Changetwo((i - 1) * 7 + purp, j, (say - 1) * 7 + purp2)
                                                     turn = 1
                                                     Exit For

@@ -48,10 +48,10 @@ Partial Public Class Form1
                                                 Exit For
                                             End If
                                         Next
-                                        If cellvalue((k - 1) * 7 + n, i) <> cellvalue((lc - 1) * 7 + m, i) And cellcolor((lc - 1) * 7 + m, i) <> 3 And cellabsence((k - 1) * 7 + n, i2) <> "×" And cellvalue((lc - 1) * 7 + m, i) <> "×" And cellvalue((lc - 1) * 7 + m, i) <> bcontd(2) And cellvalue((lc - 1) * 7 + m, i) <> bcontd(1) And cellvalue((lc - 1) * 7 + m, i) <> bcontd(3) And cellvalue((lc - 1) * 7 + m, i) <> bcontd(4) And cellvalue((lc - 1) * 7 + m, i) <> bcontd(5) And cellvalue((lc - 1) * 7 + m, i) <> bcontd(6) Then
+                                        If cellvalue((k - 1) * 7 + n, i) <> cellvalue((lc - 1) * 7 + m, i) And cellcolor((lc - 1) * 7 + m, i) <> 3 And cellabsence((k - 1) * 7 + n, i2) <> "×" And cellvalue((lc - 1) * 7 + m, i) <> "×" And cellvalue((lc - 1) * 7 + m, i) <> "集" And cellvalue((lc - 1) * 7 + m, i) <> bcontd(2) And cellvalue((lc - 1) * 7 + m, i) <> bcontd(1) And cellvalue((lc - 1) * 7 + m, i) <> bcontd(3) And cellvalue((lc - 1) * 7 + m, i) <> bcontd(4) And cellvalue((lc - 1) * 7 + m, i) <> bcontd(5) And cellvalue((lc - 1) * 7 + m, i) <> bcontd(6) Then
                                             ' Only whether cp2 stays 0 matters, not its size. It
-                                            ' is not reset between l2 passes, so the first hit
-                                            ' blocks every later pass for this candidate.
+                                            ' is not reset between l2 passes, and the move is
+                                            ' decided at l2 = 7, once all seven rows are counted.
                                             cp2 = 0
                                             For l2 = 1 To 7
                                                 If lc <> k Then
@@ -80,7 +80,7 @@ Partial Public Class Form1
                                                         cp2 = cp2 + 1
                                                     End If
                                                 Next
-                                                If cp2 = 0 And cellcolor(((lc - 1) * 7 + m), i) <> 3 Then
+                                                If l2 = 7 And cp2 = 0 And cellcolor(((lc - 1) * 7 + m), i) <> 3 Then
                                                     Changetwo(((k - 1) * 7) + n, i, ((lc - 1) * 7) + m)
                                                     bl = 1
                                                     Exit For
@@ -140,7 +140,7 @@ Partial Public Class Form1
                                                 Exit For
                                             End If
                                         Next
-                                        If cellvalue((k - 1) * 7 + n, i) <> cellvalue((lc - 1) * 7 + m, i) And cellcolor((lc - 1) * 7 + m, i) <> 3 And cellabsence((k - 1) * 7 + n, i2) <> "×" And cellvalue((lc - 1) * 7 + m, i) <> "×" And cellvalue((lc - 1) * 7 + m, i) <> bcontd(2) And cellvalue((lc - 1) * 7 + m, i) <> bcontd(1) And cellvalue((lc - 1) * 7 + m, i) <> bcontd(3) And cellvalue((lc - 1) * 7 + m, i) <> bcontd(4) And cellvalue((lc - 1) * 7 + m, i) <> bcontd(5) And cellvalue((lc - 1) * 7 + m, i) <> bcontd(6) Then
+                                        If cellvalue((k - 1) * 7 + n, i) <> cellvalue((lc - 1) * 7 + m, i) And cellcolor((lc - 1) * 7 + m, i) <> 3 And cellabsence((k - 1) * 7 + n, i2) <> "×" And cellvalue((lc - 1) * 7 + m, i) <> "×" And cellvalue((lc - 1) * 7 + m, i) <> "集" And cellvalue((lc - 1) * 7 + m, i) <> bcontd(2) And cellvalue((lc - 1) * 7 + m, i) <> bcontd(1) And cellvalue((lc - 1) * 7 + m, i) <> bcontd(3) And cellvalue((lc - 1) * 7 + m, i) <> bcontd(4) And cellvalue((lc - 1) * 7 + m, i) <> bcontd(5) And cellvalue((lc - 1) * 7 + m, i) <> bcontd(6) Then
                                             cp2 = 0
                                             For l2 = 1 To 7
                                                 If lc <> k Then
@@ -166,7 +166,7 @@ Partial Public Class Form1
                                                         cp2 = cp2 + 1
                                                     End If
                                                 Next
-                                                If cp2 = 0 And cellcolor(((lc - 1) * 7 + m), i) <> 3 Then
+                                                If l2 = 7 And cp2 = 0 And cellcolor(((lc - 1) * 7 + m), i) <> 3 Then
                                                     Changetwo(((k - 1) * 7) + n, i, ((lc - 1) * 7) + m)
                                                     bl = 1
                                                     Exit For
@@ -230,7 +230,7 @@ Partial Public Class Form1
         For j = 1 To 35
             For k = 1 To 24
                 For i = k + 1 To 24
-                    If cellteach2(j, k) = cellteach1(j, i) And cellvalue(j, i) <> bcontd(4) And cellvalue(j, i) <> "×" And cellvalue(j, i) <> "集" And cellvalue(j, i) <> "行" Then
+                    If cellteach2(j, k) = cellteach1(j, i) And cellvalue(j, i) <> bcontd(4) And cellvalue(j, i) <> "×" And cellvalue(j, i) <> "集" And cellvalue(j, i) <> "行" And cellvalue(j, k) <> bcontd(4) And cellvalue(j, k) <> "×" And cellvalue(j, k) <> "集" And cellvalue(j, k) <> "行" Then
                         ' A second teacher matching a later column's first teacher, or the
                         ' reverse, weighs 0.4. Exit For counts each column k at most once per
                         ' check.
@@ -244,7 +244,7 @@ Partial Public Class Form1
         For j = 1 To 35
             For k = 1 To 24
                 For i = k + 1 To 24
-                    If cellteach1(j, k) = cellteach2(j, i) And cellvalue(j, i) <> bcontd(4) And cellvalue(j, i) <> "×" And cellvalue(j, i) <> "集" And cellvalue(j, i) <> "行" Then
+                    If cellteach1(j, k) = cellteach2(j, i) And cellvalue(j, i) <> bcontd(4) And cellvalue(j, i) <> "×" And cellvalue(j, i) <> "集" And cellvalue(j, i) <> "行" And cellvalue(j, k) <> bcontd(4) And cellvalue(j, k) <> "×" And cellvalue(j, k) <> "集" And cellvalue(j, k) <> "行" Then
                         phtd = phtd + 0.4
                         Exit For
                     Else
@@ -256,7 +256,7 @@ Partial Public Class Form1
         For j = 1 To 35
             For k = 1 To 24
                 For i = k + 1 To 24
-                    If cellteach1(j, k) = cellteach1(j, i) And cellvalue(j, k) <> "×" And cellvalue(j, k) <> bcontd(4) And cellvalue(j, k) <> bcontd(1) And cellvalue(j, k) <> bcontd(2) And cellvalue(j, k) <> bcontd(3) And cellvalue(j, k) <> "集" And cellvalue(j, k) <> bcontd(5) And cellcolor(j, k) <> 3 And cellcolor(j, i) <> 3 And cellvalue(j, i) <> "×" And cellvalue(j, i) <> bcontd(4) And cellvalue(j, i) <> bcontd(1) And cellvalue(j, i) <> bcontd(5) And cellvalue(j, i) <> bcontd(6) And cellvalue(j, k) <> "行" Then
+                    If cellteach1(j, k) = cellteach1(j, i) And cellvalue(j, k) <> "×" And cellvalue(j, k) <> bcontd(4) And cellvalue(j, k) <> bcontd(1) And cellvalue(j, k) <> bcontd(2) And cellvalue(j, k) <> bcontd(3) And cellvalue(j, k) <> "集" And cellvalue(j, k) <> bcontd(5) And cellvalue(j, k) <> bcontd(6) And cellcolor(j, k) <> 3 And cellcolor(j, i) <> 3 And cellvalue(j, i) <> "×" And cellvalue(j, i) <> bcontd(4) And cellvalue(j, i) <> bcontd(1) And cellvalue(j, i) <> bcontd(2) And cellvalue(j, i) <> bcontd(3) And cellvalue(j, i) <> "集" And cellvalue(j, i) <> bcontd(5) And cellvalue(j, i) <> bcontd(6) And cellvalue(j, k) <> "行" And cellvalue(j, i) <> "行" Then
                         ' The same first teacher in two columns of a row weighs 1. Because of Exit
                         ' For, three columns sharing a teacher add 2, not 3: k=a stops at b, and
                         ' k=b stops at c.
@@ -414,7 +414,7 @@ Partial Public Class Form1
                                     Exit For
                                 End If
                             Next
-                            If cellvalue(ys, m) <> "×" And cellvalue(ys, m) <> bcontd(4) And cellvalue(ys, m) <> bcontd(1) And cellvalue(ys, m) <> bcontd(2) And cellvalue(ys, m) <> bcontd(3) And cellvalue(ys, m) <> "集" And cellvalue(ys, m) <> bcontd(5) And cellvalue(ys, m) <> bcontd(6) And cellcolor(ys, m) <> 3 And cellabsence(ys, tno) <> "×" And m <> ys And cellabsence(ys, z) <> "×" Then
+                            If cellvalue(ys, m) <> "×" And cellvalue(ys, m) <> bcontd(4) And cellvalue(ys, m) <> bcontd(1) And cellvalue(ys, m) <> bcontd(2) And cellvalue(ys, m) <> bcontd(3) And cellvalue(ys, m) <> "集" And cellvalue(ys, m) <> bcontd(5) And cellvalue(ys, m) <> bcontd(6) And cellcolor(ys, m) <> 3 And cellabsence(ys, tno) <> "×" And k <> ys And cellabsence(ys, z) <> "×" Then
                                 ' ks also counts the candidate cell itself, so it is at least 1.
                                 For ilr = 1 To 35
                                     For ip = 1 To 24

@@ -40,7 +40,8 @@ dde:
 
 
         iz = 0
-        ' bz = 7 means no target block has been picked yet, because real blocks are 1 to 5.
+        ' bz = 7 means no target block has been picked for this duplicate yet, because real
+        ' blocks are 1 to 5.
         bz = 7
         For k = 1 To 24
 
@@ -79,10 +80,11 @@ dde:
                             '同じ科目で異なる教師
                             '同じ種類で異なる科目
 
-                            count = 0
+                            bz = 7
                             ' Other blocks are tried in jrand's random order, so repeated calls do
                             ' not favour block 1.
                             For l = 1 To 5
+                                count = 0
                                 For m = 1 To 7
                                     If cellvalue((j - 1) * 7 + i, k) = cellvalue((jrand(l) - 1) * 7 + m, k) And
                                    j <> jrand(l) Then
@@ -117,8 +119,9 @@ dde:
                                     Next
 
                                     ' The swap needs both teachers to be free in the other cell's
-                                    ' column. cellabsence is checked for the target's teacher (de)
-                                    ' and for the moving cell's teacher (name3).
+                                    ' slot. cellabsence is checked for the target's teacher (de) at
+                                    ' the moving cell's slot and for the moving cell's teacher
+                                    ' (name3) at the target's slot.
                                     If cellvalue((bz - 1) * 7 + m, k) <> "×" And
                                         cellvalue((bz - 1) * 7 + m, k) <> bcontd(4) And
                                         cellvalue((bz - 1) * 7 + m, k) <> bcontd(1) And
@@ -128,7 +131,7 @@ dde:
                                         cellvalue((bz - 1) * 7 + m, k) <> bcontd(5) And
                                         cellvalue((bz - 1) * 7 + m, k) <> bcontd(6) And
                                         cellcolor((bz - 1) * 7 + m, k) <> 3 And
-                                        cellabsence((bz - 1) * 7 + m, de) <> "×" And
+                                        cellabsence((j - 1) * 7 + i, de) <> "×" And
                                         cellabsence((bz - 1) * 7 + m, name3) <> "×" Then
 
                                         Call Changetwo((j - 1) * 7 + i, k, (bz - 1) * 7 + m)
@@ -167,7 +170,8 @@ dde:
         l = 0
         i = 0
         C3 = 0
-        j = 0
+        ' j keeps the lowest phtd + phsd seen so far, so it starts above any sum.
+        j = Integer.MaxValue
 
         ' This is a hard cap of 3750 rounds, so the search always ends even if clashes remain.
         Do While k < 3750

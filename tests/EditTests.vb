@@ -97,7 +97,7 @@ Public Class EditTests
     End Sub
 
     <Fact>
-    Public Sub CancelAtTheLoadConfirmationLeavesTheGrid()
+    Public Sub CancelAtTheLoadConfirmationOrAFileDialogLeavesTheGrid()
         Ui.Run(Sub()
                    Ui.Start(Sub()
                                 Fixture.WriteSchool()
@@ -109,6 +109,11 @@ Public Class EditTests
                    Assert.Contains("呼込データ作成は2026/04/01 08:00:00です", Ui.Messages)
                    Assert.Equal("", Cell(3, 6) & "")
                    Assert.Equal(0, Form1.cellcolor(3, 1))
+                   Ui.Messages.Clear()
+                   For Each b As Button In {Form1.Button7, Form1.Button11, Form1.Button6}   'the file dialogs are cancelled
+                       b.PerformClick()
+                   Next
+                   Assert.Empty(Ui.Messages)
                End Sub)
     End Sub
 

@@ -27,11 +27,27 @@ Public Class ExcelTests
     End Sub
 
     <Fact>
+    Public Sub PrintExportWithoutItsSheetReportsTheErrorOnly()
+        Ui.Run(Sub()
+                   Ui.StartWithWeek()
+                   Using book As New XLWorkbook()
+                       book.AddWorksheet("1")
+                       book.SaveAs("Data/PrintTemp/時間割印刷.xlsx")
+                   End Using
+                   Form1.Button30.PerformClick()
+                   Assert.Single(Ui.Messages)
+                   Assert.StartsWith("エラー: ", Ui.Messages(0))
+               End Sub)
+    End Sub
+
+    <Fact>
     Public Sub PrintDataKeepsThePreviousFileAndWritesTheLayout()
         Ui.Run(Sub()
                    Ui.StartWithWeek()
                    Form1.cellabsence(3, 1) = "×"
                    File.WriteAllText("Data/PrintTemp/PrintdataBackup01.txt", "old")
+                   Form1.Button31.PerformClick()   'the dialog is cancelled
+                   Assert.Equal("old", File.ReadAllText("Data/PrintTemp/PrintdataBackup01.txt"))
                    Ui.Answers.Enqueue(Path.GetFullPath("Data/PrintTemp/PrintdataBackup01.txt"))
                    Form1.Button31.PerformClick()
                    Assert.Equal("old", File.ReadAllText("Data/PrintTemp/PrintdataBackup02.txt"))
