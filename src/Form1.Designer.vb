@@ -330,7 +330,7 @@ Partial Class Form1
         Me.Label2.Location = New System.Drawing.Point(6, 46)
         Me.Label2.Name = "Label2"
         Me.Label2.Size = New System.Drawing.Size(100, 12)
-        Me.Label2.Text = "許容減少数"
+        Me.Label2.Text = "許容増加数"
         Me.TextBox5.Location = New System.Drawing.Point(110, 43)
         Me.TextBox5.Name = "TextBox5"
         Me.TextBox5.Size = New System.Drawing.Size(60, 19)
@@ -365,7 +365,7 @@ Partial Class Form1
         Me.Label5.Location = New System.Drawing.Point(6, 71)
         Me.Label5.Name = "Label5"
         Me.Label5.Size = New System.Drawing.Size(100, 12)
-        Me.Label5.Text = "許容減少数"
+        Me.Label5.Text = "許容増加数"
         Me.TextBox6.Location = New System.Drawing.Point(110, 68)
         Me.TextBox6.Name = "TextBox6"
         Me.TextBox6.Size = New System.Drawing.Size(60, 19)

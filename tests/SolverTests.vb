@@ -213,7 +213,13 @@ Public Class SolverTests
     <Fact>
     Public Sub ClashMarksReachTheLastClassAndTheSecondTeacherButNotEmptyCells()
         Ui.Run(Sub()
-                   Ui.StartWithWeek()
+                   Ui.StartWithWeek(Sub()
+                                        Dim boxes() As String = Fixture.Boxes()
+                                        For i As Integer = 172 To 177   'no "×" among the subjects that may repeat, so "×" cells are not fixed
+                                            boxes(i) = "学"
+                                        Next
+                                        Fixture.WritePersonal(boxes)
+                                    End Sub)
                    '3-5 meets 3-6 through its second teacher in slot 11; 3-7 and 3-8 share 山田 in slot 10
                    For Each t In {(5, "山田", "小林"), (6, "小林", "小林"), (7, "山田", "山田"), (8, "山田", "山田")}
                        Form1.grade3(t.Item1, 1, 1) = "数"
@@ -323,6 +329,51 @@ Public Class SolverTests
                    Form1.Button20.PerformClick()
                    Form1.教師重複ずれ処理()
                    Assert.NotEqual(Form1.cellteach1(1, 1), Form1.cellteach1(1, 2))
+               End Sub)
+    End Sub
+
+    ''' <summary>
+    ''' 田中 teaches 1-1 and 1-2 in slot 1, and 1-1 in periods 1 to 5 of every other day, so the
+    ''' panel's teacher passes can only mend the clash by moving 1-2's 数 to a period 6, where 1-2
+    ''' has 英 (佐藤).
+    ''' </summary>
+    <Theory>
+    <InlineData("Button4")>
+    <InlineData("Button5")>
+    <InlineData("Button6")>
+    Public Sub PanelTeacherPassesTryEveryPeriodOfADay(button As String)
+        Ui.Run(Sub()
+                   Ui.StartWithWeek(Sub()
+                                        Dim l As New List(Of Object()) From {New Object() {1, 1, "国"}, New Object() {2, 1, "数"}}
+                                        For s As Integer = 8 To 35
+                                            If (s - 1) Mod 7 < 5 Then l.Add({1, s, "国"})
+                                            If (s - 1) Mod 7 < 6 Then l.Add({2, s, "英"})
+                                        Next
+                                        WriteWeek(l.ToArray())
+                                    End Sub)
+                   Form1.TextBox3.Text = "1"   'one round
+                   Form1.Button34.PerformClick()
+                   Rnd(-1)
+                   Randomize(1)   'the same draws on every run
+                   CType(Form25.Controls.Find(button, True)(0), Button).PerformClick()
+                   Assert.NotEqual(Form1.cellteach1(1, 1), Form1.cellteach1(1, 2))
+               End Sub)
+    End Sub
+
+    <Fact>
+    Public Sub SubjectShiftPassTakesAFreeDayAndChecksWhereTheTeacherLands()
+        Ui.Run(Sub()
+                   '1-1 has 国 twice on day 1 and 数 (佐藤) on day 3, and 佐藤 is away in slot 1;
+                   '1-2 has 国 twice on day 1, once on day 3, and 数 on day 5
+                   Ui.StartWithWeek(Sub() WriteWeek({1, 1, "国"}, {1, 2, "国"}, {1, 15, "数"},
+                                                    {2, 3, "国"}, {2, 4, "国"}, {2, 15, "国"}, {2, 29, "数"}))
+                   Form1.cellabsence(1, Array.IndexOf(Form1.teachername, "佐藤")) = "×"
+                   Form1.Button20.PerformClick()
+                   Rnd(-1)
+                   Randomize(28)   'days in the order 3, 5, 4, 1, 2
+                   Form1.教科重複ずれ処理()
+                   Assert.Equal("国", Form1.cellsubject(1, 1))
+                   Assert.Equal(1, OnDay(2, 1, "国"))
                End Sub)
     End Sub
 
