@@ -274,6 +274,14 @@ Partial Public Class Form1
                                             ' count of 0 allows the swap.
                                             Dim Koma As Integer = 0
 
+                                            ' The moving lesson's first teacher already teaches
+                                            ' in the target row.
+                                            For j6 = 1 To 24
+                                                If cellteach1((i4 - 1) * 7 + i6, j6) = cellteach1((i2 - 1) * 7 + j2, i3) Then
+                                                    Koma = Koma + 1
+                                                End If
+                                            Next
+
                                             '交換先の教科が最初の教科と同じか
                                             For i7 = 1 To 7
                                                 ' The target lesson's subject already occurs on the
@@ -291,14 +299,6 @@ Partial Public Class Form1
                                                     ' somewhere in the source row. That teacher would be
                                                     ' booked twice after the swap.
                                                     If cellteach1((i2 - 1) * 7 + j2, j6) = cellteach1((i4 - 1) * 7 + i6, i3) Then
-                                                        Koma = Koma + 1
-                                                    End If
-                                                Next
-
-                                                ' The moving lesson's first teacher already teaches
-                                                ' in the target row.
-                                                For j6 = 1 To 24
-                                                    If cellteach1((i4 - 1) * 7 + i6, j6) = cellteach1((i2 - 1) * 7 + j2, i3) Then
                                                         Koma = Koma + 1
                                                     End If
                                                 Next
@@ -420,6 +420,14 @@ Partial Public Class Form1
                                             And cellabsence((i2 - 1) * 7 + j2, absenumber2) <> "×" Then
                                             Dim Koma As Integer = 0
 
+                                            ' The moving lesson's first teacher already teaches
+                                            ' in the target row.
+                                            For j6 = 1 To 24
+                                                If cellteach1((i4 - 1) * 7 + i6, j6) = cellteach1((i2 - 1) * 7 + j2, i3) Then
+                                                    Koma = Koma + 1
+                                                End If
+                                            Next
+
                                             '交換先の教科が最初の教科と同じか
                                             For i7 = 1 To 7
                                                 If cellvalue((i4 - 1) * 7 + i6, i3) = cellvalue((i2 - 1) * 7 + i7, i3) And i4 <> i2 Then
@@ -430,14 +438,6 @@ Partial Public Class Form1
                                                 '交換先の教師が交換元の曜日にいるか
                                                 For j6 = 1 To 24
                                                     If cellteach1((i2 - 1) * 7 + j2, j6) = cellteach1((i4 - 1) * 7 + i6, i3) Then
-                                                        Koma = Koma + 1
-                                                    End If
-                                                Next
-
-                                                ' The moving lesson's first teacher already teaches
-                                                ' in the target row.
-                                                For j6 = 1 To 24
-                                                    If cellteach1((i4 - 1) * 7 + i6, j6) = cellteach1((i2 - 1) * 7 + j2, i3) Then
                                                         Koma = Koma + 1
                                                     End If
                                                 Next
@@ -554,6 +554,14 @@ Partial Public Class Form1
                                             And cellabsence((i2 - 1) * 7 + j2, absenumber2) <> "×" Then
                                             Dim Koma As Integer = 0
 
+                                            ' The moving lesson's first teacher already teaches
+                                            ' in the target row.
+                                            For j6 = 1 To 24
+                                                If cellteach1((i4 - 1) * 7 + i6, j6) = cellteach1((i2 - 1) * 7 + j2, i3) Then
+                                                    Koma = Koma + 1
+                                                End If
+                                            Next
+
                                             '交換先の教科が最初の教科と同じか
                                             For i7 = 1 To 7
                                                 If cellvalue((i4 - 1) * 7 + i6, i3) = cellvalue((i2 - 1) * 7 + i7, i3) And i4 <> i2 Then
@@ -564,14 +572,6 @@ Partial Public Class Form1
                                                 '交換先の教師が交換元の曜日にいるか
                                                 For j6 = 1 To 24
                                                     If cellteach1((i2 - 1) * 7 + j2, j6) = cellteach1((i4 - 1) * 7 + i6, i3) Then
-                                                        Koma = Koma + 1
-                                                    End If
-                                                Next
-
-                                                ' The moving lesson's first teacher already teaches
-                                                ' in the target row.
-                                                For j6 = 1 To 24
-                                                    If cellteach1((i4 - 1) * 7 + i6, j6) = cellteach1((i2 - 1) * 7 + j2, i3) Then
                                                         Koma = Koma + 1
                                                     End If
                                                 Next
