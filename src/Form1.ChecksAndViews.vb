@@ -238,11 +238,10 @@ Partial Public Class Form1
             Form15.Hide()
             For i = 1 To 24
                 For ii = 1 To 35
-                    Dim dgv As DataGridView = DirectCast(Me.DataGridView1, DataGridView)
                     Dim c As DataGridViewCell
 
                     'セルを直接指定している
-                    c = dgv.Rows(i + 1).Cells(ii + 1)
+                    c = DataGridView1.Rows(i + 1).Cells(ii + 1)
                     c.Style.BackColor = Color.Empty
                 Next
             Next
@@ -268,29 +267,27 @@ Partial Public Class Form1
         For i = 1 To 24
             For ii = 1 To 35
 
-                Dim dgv As DataGridView = DirectCast(Me.DataGridView1, DataGridView)
                 Dim c As DataGridViewCell
 
                 'セルを直接指定している
-                c = dgv.Rows(i + 1).Cells(ii + 1)
+                c = DataGridView1.Rows(i + 1).Cells(ii + 1)
                 c.Style.BackColor = Color.Empty
 
             Next
         Next
         For i = 1 To 24
             For ii = 1 To 35
-                Dim dgv As DataGridView = DirectCast(Me.DataGridView1, DataGridView)
                 Dim c As DataGridViewCell
-                dgv.Rows(i + 1).Cells(ii + 1).Value = cellsubject(ii, i)
+                DataGridView1.Rows(i + 1).Cells(ii + 1).Value = cellsubject(ii, i)
                 For iii = i + 1 To 24
                     ' Yellow marks a teacher of this class who appears as either teacher of a
                     ' later class in the same slot. The pair is skipped when this class's cell is
                     ' fixed, and "×" (no lesson) is no teacher.
                     If cellteach1(ii, i) <> "×" And (cellteach1(ii, i) = cellteach1(ii, iii) Or cellteach1(ii, i) = cellteach2(ii, iii)) Or cellteach2(ii, i) <> "×" And (cellteach2(ii, i) = cellteach1(ii, iii) Or cellteach2(ii, i) = cellteach2(ii, iii)) Then
                         If cellcolor(ii, i) <> 3 Then
-                            c = dgv.Rows(i + 1).Cells(ii + 1)
+                            c = DataGridView1.Rows(i + 1).Cells(ii + 1)
                             c.Style.BackColor = Color.Yellow
-                            c = dgv.Rows(iii + 1).Cells(ii + 1)
+                            c = DataGridView1.Rows(iii + 1).Cells(ii + 1)
                             c.Style.BackColor = Color.Yellow
                         End If
                     End If
@@ -310,13 +307,12 @@ Partial Public Class Form1
                         ' Cyan marks the same subject twice in one class on one day. This pass
                         ' runs after the teacher pass, so cyan overwrites yellow on a shared cell.
                         If cellsubject(iiii, iii) = cellsubject(iiiii, iii) And cellcolor(iiii, iii) <> 3 Then
-                            Dim dgv As DataGridView = DirectCast(Me.DataGridView1, DataGridView)
                             Dim c As DataGridViewCell
 
                             'セルを直接指定している
-                            c = dgv.Rows(iii + 1).Cells(iiii + 1)
+                            c = DataGridView1.Rows(iii + 1).Cells(iiii + 1)
                             c.Style.BackColor = Color.Cyan
-                            c = dgv.Rows(iii + 1).Cells(iiiii + 1)
+                            c = DataGridView1.Rows(iii + 1).Cells(iiiii + 1)
                             c.Style.BackColor = Color.Cyan
                         End If
 
@@ -337,10 +333,9 @@ Partial Public Class Form1
 
             For ii = 1 To 35
 
-                Dim dgv As DataGridView = DirectCast(Me.DataGridView1, DataGridView)
                 Dim c As DataGridViewCell
                 If cellsubject(ii, i) = Form2.TextBox1.Text Then
-                    c = dgv.Rows(i + 1).Cells(ii + 1)
+                    c = DataGridView1.Rows(i + 1).Cells(ii + 1)
                     c.Style.ForeColor = Color.Red
                     cellcolor(ii, i) = 3
                 End If
@@ -354,11 +349,10 @@ Partial Public Class Form1
         For i = 1 To 25
 
             For ii = 1 To 35
-                Dim dgv As DataGridView = DirectCast(Me.DataGridView1, DataGridView)
                 Dim c As DataGridViewCell
 
                 If cellsubject(ii, i) = Form2.TextBox1.Text Then
-                    c = dgv.Rows(i + 1).Cells(ii + 1)
+                    c = DataGridView1.Rows(i + 1).Cells(ii + 1)
                     c.Style.ForeColor = Color.Black
                     cellcolor(ii, i) = 0
                 End If
@@ -435,11 +429,10 @@ Partial Public Class Form1
         misscheck1 = True
         For j = 1 To 24
             For i = 1 To 35
-                Dim dgv As DataGridView = DirectCast(Me.DataGridView1, DataGridView)
                 Dim c As DataGridViewCell
 
                 'セルを直接指定している
-                c = dgv.Rows(j + 1).Cells(i + 1)
+                c = DataGridView1.Rows(j + 1).Cells(i + 1)
                 c.Style.BackColor = Color.Empty
             Next
         Next
@@ -451,12 +444,11 @@ Partial Public Class Form1
                 For ii = 1 To 28
                     If ii = 28 Then
                         If cellsubject(i, j) <> grade1(j, ii, 1) Then
-                            Dim dgv As DataGridView = DirectCast(Me.DataGridView1, DataGridView)
                             Dim c As DataGridViewCell
 
                             '色設定(黄色の背景色に設定)
                             'セルを直接指定している
-                            c = dgv.Rows(j + 1).Cells(i + 1)
+                            c = DataGridView1.Rows(j + 1).Cells(i + 1)
                             c.Style.BackColor = Color.Yellow
 
                         Else
@@ -477,12 +469,11 @@ Partial Public Class Form1
                 For ii = 1 To 28
                     If ii = 28 Then
                         If cellsubject(i, j) <> grade2(j - 8, ii, 1) Then
-                            Dim dgv As DataGridView = DirectCast(Me.DataGridView1, DataGridView)
                             Dim c As DataGridViewCell
 
                             '色設定(黄色の背景色に設定)
                             'セルを直接指定している
-                            c = dgv.Rows(j + 1).Cells(i + 1)
+                            c = DataGridView1.Rows(j + 1).Cells(i + 1)
                             c.Style.BackColor = Color.Yellow
 
                         Else
@@ -503,12 +494,11 @@ Partial Public Class Form1
                 For ii = 1 To 28
                     If ii = 28 Then
                         If cellsubject(i, j) <> grade3(j - 16, ii, 1) Then
-                            Dim dgv As DataGridView = DirectCast(Me.DataGridView1, DataGridView)
                             Dim c As DataGridViewCell
 
                             '色設定(黄色の背景色に設定)
                             'セルを直接指定している
-                            c = dgv.Rows(j + 1).Cells(i + 1)
+                            c = DataGridView1.Rows(j + 1).Cells(i + 1)
                             c.Style.BackColor = Color.Yellow
                         Else
                             misssu = misssu + 1

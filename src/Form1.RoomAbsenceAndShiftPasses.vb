@@ -3,7 +3,7 @@ Partial Public Class Form1
     Inherits System.Windows.Forms.Form
 
     Public Sub 教室重複処理()
-        Dim k, n, lc, l, m, l2, i4p, mxp, cfp, bl, cp, cp2 As Integer
+        Dim k, n, lc, l, m, l2, mxp, bl, cp, cp2 As Integer
         bl = 0
         For k = 1 To 5
             For n = 1 To 7
@@ -106,7 +106,7 @@ Partial Public Class Form1
     ''' high end, so ties resolve toward later rows.
     ''' </summary>
     Public Sub 教室重複逆処理()
-        Dim k, n, lc, l, m, l2, i4p, mxp, cfp, bl, cp, cp2 As Integer
+        Dim k, n, lc, l, m, l2, mxp, bl, cp, cp2 As Integer
         bl = 0
         For k = 5 To 1 Step -1
             For n = 7 To 1 Step -1
@@ -192,7 +192,7 @@ Partial Public Class Form1
     ''' search covers all 35 rows, not only the same block.
     ''' </summary>
     Public Sub 教師休処理()
-        Dim k, n, l, m As Integer
+        Dim k, n, l As Integer
         For i = 1 To num
             For k = 1 To 35
                 If teachername(i) <> "×" Then

@@ -134,7 +134,6 @@ Partial Public Class Form1
     ''' takes part, including index 0.
     ''' </summary>
     Public Function GetRanks(arr As Integer(), Optional isAsc As Boolean = False)
-        Dim arrLen As Integer = UBound(arr) - LBound(arr) + 1
         Dim items As Integer
         Dim i As Integer
 

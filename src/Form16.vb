@@ -220,9 +220,7 @@ Public Class Form16
     Public Sub AutoLoad()
         Dim sr As StreamReader = Nothing
         Dim FilePath As String = Path.GetFullPath(".\data\LastTime\Form16LastBackup01.txt")
-        Dim FileName As String = ""
 
-        Dim ofd As New OpenFileDialog()
         Try
             sr = New StreamReader(FilePath,
                                 System.Text.Encoding.GetEncoding("utf-8"))
@@ -232,7 +230,6 @@ Public Class Form16
 
             LineNum = 0
             ' Field 0 is the save timestamp and is not used.
-            Dim Dw As String = fields(LineNum)
             LineNum = LineNum + 1
 
             TextBox1.Text = fields(LineNum)
@@ -473,23 +470,16 @@ Public Class Form16
 
 
         Dim FilePath As String = Path.GetFullPath(".\Data\RealTotal\CumulativeTotal\alldata.txt")
-        Dim FileName As String = ""
 
-
-        ' The dialog is never shown and only carries the fixed path.
-        Dim ofd As New OpenFileDialog()
-        ofd.InitialDirectory = FilePath
-        ofd.FileName = FilePath
         yobiok = True
         Try
-            sr = New StreamReader(ofd.FileName,
+            sr = New StreamReader(FilePath,
                                     System.Text.Encoding.GetEncoding("utf-8"))
             Dim line As String = sr.ReadLine()
             Dim fields As String() = line.Split(","c)
             Dim LineNum As Integer = 0
 
             LineNum = 0
-            Dim Dw As String = fields(LineNum)
             LineNum = LineNum + 1
 
             For k As Integer = 0 To 50

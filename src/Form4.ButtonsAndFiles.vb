@@ -571,18 +571,12 @@ Partial Public Class Form4
         ' GetFullPath resolves the relative path against the current directory. Windows paths
         ' ignore case, so "data" and "Data" name the same folder.
         Dim selectFolder As String = System.IO.Path.GetFullPath(".\data\SubjectTeacher\1年\")
-        'OpenFileDialogクラスのインスタンスを作成
-        Dim ofd As New OpenFileDialog()
-        ofd.InitialDirectory = selectFolder
-        ' The dialog is never shown here; it only carries the path of the base file.
-        ofd.FileName = selectFolder + "grade1-base.txt"
 
         Try
             '●StreamReader: テキストファイル読み込み
-            sr = New System.IO.StreamReader(ofd.FileName, System.Text.Encoding.GetEncoding("utf-8"))
+            sr = New System.IO.StreamReader(selectFolder + "grade1-base.txt", System.Text.Encoding.GetEncoding("utf-8"))
 
             Dim readstr() As String = sr.ReadLine().Split(","c)
-            Dim datetxt As String = readstr(0)
 
             'key=------------------------------1年1組
             Dim co As Integer '1列目

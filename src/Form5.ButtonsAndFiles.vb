@@ -646,22 +646,17 @@ Partial Public Class Form5
     End Sub
 
     ''' <summary>
-    ''' This loads grade2-base.txt without showing any dialog. The OpenFileDialog only holds the
-    ''' path. Unlike the load button, it skips the timestamp prompt and sets the Form5 flags, but it
-    ''' does not recolour GroupBox2.
+    ''' This loads grade2-base.txt without showing any dialog. Unlike the load button, it skips the
+    ''' timestamp prompt and sets the Form5 flags, but it does not recolour GroupBox2.
     ''' </summary>
     Sub AutoLoad()
         Dim sr As System.IO.StreamReader = Nothing
         Dim current_dir As String = System.IO.Path.GetFullPath(".\data\SubjectTeacher\2年\")
-        Dim ofd As New OpenFileDialog()
-        ofd.InitialDirectory = current_dir
-        ofd.FileName = current_dir & "grade2-base.txt"
 
         Try
-            sr = New System.IO.StreamReader(ofd.FileName, System.Text.Encoding.GetEncoding("utf-8"))
+            sr = New System.IO.StreamReader(current_dir & "grade2-base.txt", System.Text.Encoding.GetEncoding("utf-8"))
             Dim setbuf As String() = Nothing
             setbuf = sr.ReadLine().Split(","c)
-            Dim timeke As String = setbuf(0)
             Dim index As Integer = 1
             If setbuf(index) = "2-1" Then
                 index += 1

@@ -659,23 +659,18 @@ Partial Public Class Form6
     End Sub
     '作業Form自動呼込 okの場合作業formに直接呼込
     Public Sub AutoLoad()
-        ' Reads grade3-base.txt with no dialog and no date prompt; the OpenFileDialog only holds
-        ' the path. On success it sets yobiok and yobiokf6, and on any failure it clears them.
+        ' Reads grade3-base.txt with no dialog and no date prompt. On success it sets yobiok and
+        ' yobiokf6, and on any failure it clears them.
         Dim i As Integer
         ' ファイル読込
         Dim sr As StreamReader = Nothing
         Dim DirFILE As String = System.IO.Path.GetFullPath(".\data\SubjectTeacher\3年\")
-        Dim ofd As New OpenFileDialog()
-
-        ofd.InitialDirectory = DirFILE
-        ofd.FileName = DirFILE & "grade3-base.txt"
 
         Try
-            ' 呼込作業　ofd.Filenameから呼込
-            sr = New StreamReader(ofd.FileName, System.Text.Encoding.GetEncoding("utf-8")) 'ファイルフルパス
+            ' 呼込作業　DirFILEから呼込
+            sr = New StreamReader(DirFILE & "grade3-base.txt", System.Text.Encoding.GetEncoding("utf-8")) 'ファイルフルパス
 
             Dim strAR = sr.ReadLine.Split(","c) '一行読込
-            Dim day As String = strAR(0) '年月を取得
             i = 1
             If strAR(i) = "3-1" Then
                 i = i + 1
