@@ -101,26 +101,26 @@ Partial Public Class Form1
         For i = 1 To 35
             ' The bound comes from Form3.num, not this form's num.
             For j = 1 To Form3.num
-                cellteacherpieses(i, j) = 0
+                cellteacherpieces(i, j) = 0
                 For ii = 1 To 24
                     ' A teacher named in both columns gets 2 from each loop, 4 in all, which is
                     ' one period. A teacher sharing a non-体 subject gets 4. A shared 体 gets 1, or
                     ' 2 in classes 7 and 23.
                     If cellteach1(i, ii) = teachername(j) Then
                         If cellteach2(i, ii) = teachername(j) Then
-                            cellteacherpieses(i, j) = cellteacherpieses(i, j) + 2
+                            cellteacherpieces(i, j) = cellteacherpieces(i, j) + 2
                             If cellcolor(i, ii) = 3 Then
-                                cellteacherpiesescolor(i, j) = 3
+                                cellteacherpiecescolor(i, j) = 3
                             End If
                         Else
                             If cellsubject(i, ii) = "体" Then
                                 If ii = 7 Or ii = 23 Then
-                                    cellteacherpieses(i, j) = cellteacherpieses(i, j) + 2
+                                    cellteacherpieces(i, j) = cellteacherpieces(i, j) + 2
                                 Else
-                                    cellteacherpieses(i, j) = cellteacherpieses(i, j) + 1
+                                    cellteacherpieces(i, j) = cellteacherpieces(i, j) + 1
                                 End If
                             Else
-                                cellteacherpieses(i, j) = cellteacherpieses(i, j) + 4
+                                cellteacherpieces(i, j) = cellteacherpieces(i, j) + 4
                             End If
                         End If
                     End If
@@ -128,16 +128,16 @@ Partial Public Class Form1
                 For ii = 1 To 24
                     If cellteach2(i, ii) = teachername(j) Then
                         If cellteach1(i, ii) = teachername(j) Then
-                            cellteacherpieses(i, j) = cellteacherpieses(i, j) + 2
+                            cellteacherpieces(i, j) = cellteacherpieces(i, j) + 2
                         Else
                             If cellsubject(i, ii) = "体" Then
                                 If ii = 7 Or ii = 23 Then
-                                    cellteacherpieses(i, j) = cellteacherpieses(i, j) + 2
+                                    cellteacherpieces(i, j) = cellteacherpieces(i, j) + 2
                                 Else
-                                    cellteacherpieses(i, j) = cellteacherpieses(i, j) + 1
+                                    cellteacherpieces(i, j) = cellteacherpieces(i, j) + 1
                                 End If
                             Else
-                                cellteacherpieses(i, j) = cellteacherpieses(i, j) + 4
+                                cellteacherpieces(i, j) = cellteacherpieces(i, j) + 4
                             End If
 
                         End If
@@ -145,7 +145,7 @@ Partial Public Class Form1
                 Next
                 ' / gives a Double, which is stored back into an Integer by rounding to nearest
                 ' even. So 6 quarters become 2, and 2 quarters become 0.
-                cellteacherpieses(i, j) = cellteacherpieses(i, j) / 4
+                cellteacherpieces(i, j) = cellteacherpieces(i, j) / 4
             Next
         Next
 
@@ -322,7 +322,7 @@ Partial Public Class Form1
         Next
     End Sub
     Private Sub Button11_Click(sender As Object, e As EventArgs) Handles Button11.Click
-        CVStext()
+        CSVtext()
     End Sub
     ''' <summary>
     ''' Marks every cell whose subject equals the text in Form2.TextBox1 as fixed, with red text and

@@ -81,7 +81,7 @@ Partial Public Class Form1
                 ' A value above 1 means the teacher has more than one piece in that period column.
                 ' Every class cell of that teacher in the column is marked and counted
                 ' individually, on top of any count from the pair check above.
-                If cellteacherpieses(pcikup, teach) > 1 Then
+                If cellteacherpieces(pcikup, teach) > 1 Then
                     For teachname = 1 To 24
                         If cellteach1(pcikup, teachname) = teachername(teach) Then
                             DataGridView1.Rows(teachname + 1).Cells(pcikup + 1).Style.BackColor = Color.Yellow
@@ -157,7 +157,7 @@ Partial Public Class Form1
         Dim teachname As Integer
         For teach = 1 To num
             For pcikup = 1 To 35
-                If cellteacherpieses(pcikup, teach) > 1 Then
+                If cellteacherpieces(pcikup, teach) > 1 Then
                     For teachname = 1 To 24
                         If cellteach1(pcikup, teachname) = teachername(teach) Then
                             DataGridView1.Rows(teachname + 1).Cells(pcikup + 1).Style.BackColor = Color.Yellow

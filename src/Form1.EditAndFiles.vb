@@ -443,24 +443,24 @@ Partial Public Class Form1
         Dim writeFile As System.IO.StreamWriter = Nothing
 
         '保存先フォルダのパスを取得する
-        Dim desktopFolder2 As String = Path.GetFullPath(".\Data\Backup\")
+        Dim backupFolder As String = Path.GetFullPath(".\Data\Backup\")
 
         '保存ファイルダイアログを指定したフォルダから作成します
-        Dim desktopDialog = New SaveFileDialog
+        Dim backupDialog = New SaveFileDialog
 
         'ファイル名を指定します
-        desktopDialog.FileName = desktopFolder2
+        backupDialog.FileName = backupFolder
 
         'フォルダを指定します
-        desktopDialog.InitialDirectory = desktopFolder2
+        backupDialog.InitialDirectory = backupFolder
 
         'ダイアログタイトルを指定します
-        desktopDialog.Title = "保存するファイルを選択してください"
+        backupDialog.Title = "保存するファイルを選択してください"
 
-        desktopDialog.RestoreDirectory = True
+        backupDialog.RestoreDirectory = True
 
         'ダイアログを表示します
-        Dim rst = desktopDialog.ShowDialog()
+        Dim rst = backupDialog.ShowDialog()
 
         If rst = DialogResult.OK Then
         Else
@@ -474,7 +474,7 @@ Partial Public Class Form1
             '文字コードを指定する
             '必要に応じてEncoding.GetEncoding(problem)を変更する
             writeFile = New System.IO.StreamWriter(
-                desktopDialog.FileName, overwrite,
+                backupDialog.FileName, overwrite,
                 System.Text.Encoding.GetEncoding("utf-8"))
 
             '内容を書き込む
@@ -550,15 +550,12 @@ Partial Public Class Form1
         Dim overwrite As Boolean = False
         Dim writeFile As System.IO.StreamWriter = Nothing
 
-        '保存ファイルのパスを取得する
-        Dim desktopFolder2 As String = Path.GetFullPath(".\Data\AutoBackup\AutoBackup01.txt")
-
         Try
 
             '文字コードを指定する
             '必要に応じてEncoding.GetEncoding(problem)を変更する
             writeFile = New System.IO.StreamWriter(
-               desktopFolder2, overwrite,
+               APB01FolderPath, overwrite,
                 System.Text.Encoding.GetEncoding("utf-8"))
 
             '内容を書き込む
@@ -599,10 +596,10 @@ Partial Public Class Form1
         Dim 呼込Data As System.IO.StreamReader = Nothing
 
         '開くファイルダイアログを指定したフォルダから作成します
-        Dim 自動保存Dialog = New OpenFileDialog
+        Dim 呼込Dialog = New OpenFileDialog
 
         '呼込フォルダのパスを取得する
-        Dim 自動保存Folder As String = IO.Path.GetFullPath(".\Data\Backup\")
+        Dim 呼込Folder As String = IO.Path.GetFullPath(".\Data\Backup\")
 
         ' Background colours are cleared before the dialog, even if the load is later cancelled.
         For np8 = 1 To 24
@@ -613,18 +610,18 @@ Partial Public Class Form1
         Next
 
         'ファイ名ダイアログのスタート場所を指定します
-        自動保存Dialog.InitialDirectory = 自動保存Folder
+        呼込Dialog.InitialDirectory = 呼込Folder
 
         'ファイル名を作成
-        自動保存Dialog.FileName = 自動保存Folder
+        呼込Dialog.FileName = 呼込Folder
 
         'ダイアログタイトルを指定します
-        自動保存Dialog.Title = "開くファイルを選択してください"
+        呼込Dialog.Title = "開くファイルを選択してください"
 
-        自動保存Dialog.RestoreDirectory = True
+        呼込Dialog.RestoreDirectory = True
 
         'ダイアログを表示します
-        Dim rst = 自動保存Dialog.ShowDialog()
+        Dim rst = 呼込Dialog.ShowDialog()
 
         If rst = DialogResult.OK Then
         Else
@@ -634,18 +631,18 @@ Partial Public Class Form1
         ' An empty file makes ReadLine return Nothing, so Split raises and the Catch reports it.
         Try
             ' StreamReaderオブジェクトの作成
-            呼込Data = New StreamReader(自動保存Dialog.FileName, System.Text.Encoding.GetEncoding("utf-8"))
+            呼込Data = New StreamReader(呼込Dialog.FileName, System.Text.Encoding.GetEncoding("utf-8"))
 
             ' CSVを、1行読み込む()
             Dim csvData() As String = 呼込Data.ReadLine().Split(","c)
 
-            Dim Label30aaa As String
-            Label30aaa = csvData(0)
+            Dim datetxt As String
+            datetxt = csvData(0)
 
             ' Cancelling here leaves subjects and colours untouched; only the background reset
             ' above has happened.
             Dim result1 As DialogResult =
-                 MessageBox.Show("呼込データ作成は" + Label30aaa + "です",
+                 MessageBox.Show("呼込データ作成は" + datetxt + "です",
                   "確認",
                   MessageBoxButtons.OKCancel)
             'CancelButtonがクリックされたとき
@@ -719,7 +716,7 @@ Partial Public Class Form1
 
     End Sub
 
-    Public Sub CVStext()
+    Public Sub CSVtext()
         ' StreamReaderオブジェクトの作成
         Dim 呼込Data As System.IO.StreamReader = Nothing
 

@@ -986,7 +986,7 @@ dde:
                 ' A count above 1 means teacher C1 has more than one piece in column B4. Every
                 ' cell of that teacher in the column turns yellow, whether the teacher is in
                 ' cellteach1 or cellteach2.
-                If cellteacherpieses(B4, C1) > 1 Then
+                If cellteacherpieces(B4, C1) > 1 Then
 
                     For kr = 1 To 24
 

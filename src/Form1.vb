@@ -35,8 +35,8 @@ Partial Public Class Form1
     Public classname(24) As String 'クラス名称の定義
     Public teacherhours(58) As Integer '各先生の授業時間数
     Public teacherhoursnum(58) As Integer '各先生の授業時間数の固有ナンバー
-    Public cellteacherpieses(36, 58) As Integer 'セルに入っている先生の数
-    Public cellteacherpiesescolor(36, 58) As Integer 'セルに入っている先生のタイプ
+    Public cellteacherpieces(36, 58) As Integer 'セルに入っている先生の数
+    Public cellteacherpiecescolor(36, 58) As Integer 'セルに入っている先生のタイプ
     Public cellteachersubject(36, 58) As String 'セルに入っている先生の授業名
     Public cellabsencenum(58) As Integer '先生の不在時間数
     Public teacherweeksum(58) As Integer '先生の週数

@@ -24,9 +24,9 @@ Public Class Form3
         Catch ex As Exception
             yobiok = False
         End Try
-        Gradewook1()
-        Gradewook2()
-        Gradewook3()
+        Gradework1()
+        Gradework2()
+        Gradework3()
     End Sub
 
     '---前のファイルをバックアップに移してから保存する
@@ -44,9 +44,9 @@ Public Class Form3
                 Next
             End Using
             yobiok = True
-            Gradewook1()
-            Gradewook2()
-            Gradewook3()
+            Gradework1()
+            Gradework2()
+            Gradework3()
             MessageBox.Show("personal-base.txtに保存しました。")
         Catch ex As Exception
             MessageBox.Show(ex.Message, "保存できませんでした。")
@@ -67,19 +67,19 @@ Public Class Form3
         Return cnt
     End Function
 
-    Public Sub Gradewook1()
+    Public Sub Gradework1()
         snum1 = 1 + 記入数(1, 23, False)
         num1 = 記入数(44, 62, True)
         num = num1 + num2 + num3
     End Sub
 
-    Public Sub Gradewook2()
+    Public Sub Gradework2()
         snum2 = 1 + 記入数(126, 148, False)
         num2 = 記入数(63, 81, True)
         num = num1 + num2 + num3
     End Sub
 
-    Public Sub Gradewook3()
+    Public Sub Gradework3()
         snum3 = 1 + 記入数(149, 171, False)
         num3 = 記入数(82, 100, True)
         num = num1 + num2 + num3

@@ -118,11 +118,11 @@ Partial Public Class Form4
         GroupBox1.Hide()
         '表示されていない時パネーを表示
         If Form3.Visible = False Then
-            ' Every value Initialization1 copies comes from Form3's controls, and Gradewook1 runs
+            ' Every value Initialization1 copies comes from Form3's controls, and Gradework1 runs
             ' on Form3 before that copy.
             Form3.Show()
         End If
-        Form3.Gradewook1()
+        Form3.Gradework1()
         '行と列の幅や高さの自動調整を無効にする
         Me.DataGridView1.AutoSizeColumnsMode = DataGridViewAutoSizeColumnsMode.None
         Me.DataGridView1.AutoSizeRowsMode = DataGridViewAutoSizeRowsMode.None

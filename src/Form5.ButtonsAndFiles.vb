@@ -530,12 +530,12 @@ Partial Public Class Form5
 
         Try
             sr = New System.IO.StreamReader(ofd.FileName, System.Text.Encoding.GetEncoding("utf-8"))
-            Dim setbuf As String() = Nothing
+            Dim readstr As String() = Nothing
             ' Only the first line is read, since the save writes everything on one line. An empty
             ' file makes ReadLine return Nothing, and Split then throws into the Catch below.
-            setbuf = sr.ReadLine().Split(","c)
-            Dim timeke As String = setbuf(0)
-            Dim retchk1 As DialogResult = MessageBox.Show("呼込データ作成は" & timeke & "です", "確認",
+            readstr = sr.ReadLine().Split(","c)
+            Dim datetxt As String = readstr(0)
+            Dim retchk1 As DialogResult = MessageBox.Show("呼込データ作成は" & datetxt & "です", "確認",
                                 MessageBoxButtons.OKCancel)
             ' Returning here still runs the Finally block, so the reader is closed on Cancel as
             ' well.
@@ -550,84 +550,84 @@ Partial Public Class Form5
             ' A label that does not match leaves index where it is. Every later label is then
             ' compared with that same field, so one wrong or missing label skips all later
             ' classes. A file whose first label is "2-2" still loads 2-2 and the classes after it.
-            If setbuf(index) = "2-1" Then
+            If readstr(index) = "2-1" Then
                 index += 1
                 For x As Integer = 1 To 4
                     For y As Integer = 1 To 28
                         ' Columns are read in the same order they were saved: x outer, y inner, 28
                         ' rows per column. Offsets x+1, x+6 … x+36 give columns 2-5, 7-10 … 37-40.
-                        DataGridView1.Rows(y + 1).Cells(x + 1).Value = setbuf(index)
-                        Form1.grade2(1, y, x) = setbuf(index)
+                        DataGridView1.Rows(y + 1).Cells(x + 1).Value = readstr(index)
+                        Form1.grade2(1, y, x) = readstr(index)
                         index += 1
                     Next
                 Next
             End If
-            If setbuf(index) = "2-2" Then
+            If readstr(index) = "2-2" Then
                 index += 1
                 For x As Integer = 1 To 4
                     For y As Integer = 1 To 28
-                        DataGridView1.Rows(y + 1).Cells(x + 6).Value = setbuf(index)
-                        Form1.grade2(2, y, x) = setbuf(index)
+                        DataGridView1.Rows(y + 1).Cells(x + 6).Value = readstr(index)
+                        Form1.grade2(2, y, x) = readstr(index)
                         index += 1
                     Next
                 Next
             End If
-            If setbuf(index) = "2-3" Then
+            If readstr(index) = "2-3" Then
                 index += 1
                 For x As Integer = 1 To 4
                     For y As Integer = 1 To 28
-                        DataGridView1.Rows(y + 1).Cells(x + 11).Value = setbuf(index)
-                        Form1.grade2(3, y, x) = setbuf(index)
+                        DataGridView1.Rows(y + 1).Cells(x + 11).Value = readstr(index)
+                        Form1.grade2(3, y, x) = readstr(index)
                         index += 1
                     Next
                 Next
             End If
-            If setbuf(index) = "2-4" Then
+            If readstr(index) = "2-4" Then
                 index += 1
                 For x As Integer = 1 To 4
                     For y As Integer = 1 To 28
-                        DataGridView1.Rows(y + 1).Cells(x + 16).Value = setbuf(index)
-                        Form1.grade2(4, y, x) = setbuf(index)
+                        DataGridView1.Rows(y + 1).Cells(x + 16).Value = readstr(index)
+                        Form1.grade2(4, y, x) = readstr(index)
                         index += 1
                     Next
                 Next
             End If
-            If setbuf(index) = "2-5" Then
+            If readstr(index) = "2-5" Then
                 index += 1
                 For x As Integer = 1 To 4
                     For y As Integer = 1 To 28
-                        DataGridView1.Rows(y + 1).Cells(x + 21).Value = setbuf(index)
-                        Form1.grade2(5, y, x) = setbuf(index)
+                        DataGridView1.Rows(y + 1).Cells(x + 21).Value = readstr(index)
+                        Form1.grade2(5, y, x) = readstr(index)
                         index += 1
                     Next
                 Next
             End If
-            If setbuf(index) = "2-6" Then
+            If readstr(index) = "2-6" Then
                 index += 1
                 For x As Integer = 1 To 4
                     For y As Integer = 1 To 28
-                        DataGridView1.Rows(y + 1).Cells(x + 26).Value = setbuf(index)
-                        Form1.grade2(6, y, x) = setbuf(index)
+                        DataGridView1.Rows(y + 1).Cells(x + 26).Value = readstr(index)
+                        Form1.grade2(6, y, x) = readstr(index)
                         index += 1
                     Next
                 Next
             End If
-            If setbuf(index) = "2-7" Then
+            If readstr(index) = "2-7" Then
                 index += 1
                 For x As Integer = 1 To 4
                     For y As Integer = 1 To 28
-                        DataGridView1.Rows(y + 1).Cells(x + 31).Value = setbuf(index)
-                        Form1.grade2(7, y, x) = setbuf(index)
+                        DataGridView1.Rows(y + 1).Cells(x + 31).Value = readstr(index)
+                        Form1.grade2(7, y, x) = readstr(index)
                         index += 1
                     Next
                 Next
             End If
-            If setbuf(index) = "2-8" Then
+            If readstr(index) = "2-8" Then
                 index += 1
                 For x As Integer = 1 To 4
                     For y As Integer = 1 To 28
-                        DataGridView1.Rows(y + 1).Cells(x + 36).Value = setbuf(index)
-                        Form1.grade2(8, y, x) = setbuf(index)
+                        DataGridView1.Rows(y + 1).Cells(x + 36).Value = readstr(index)
+                        Form1.grade2(8, y, x) = readstr(index)
                         index += 1
                     Next
                 Next
@@ -655,85 +655,85 @@ Partial Public Class Form5
 
         Try
             sr = New System.IO.StreamReader(current_dir & "grade2-base.txt", System.Text.Encoding.GetEncoding("utf-8"))
-            Dim setbuf As String() = Nothing
-            setbuf = sr.ReadLine().Split(","c)
+            Dim readstr As String() = Nothing
+            readstr = sr.ReadLine().Split(","c)
             Dim index As Integer = 1
-            If setbuf(index) = "2-1" Then
+            If readstr(index) = "2-1" Then
                 index += 1
                 For x As Integer = 1 To 4
                     For y As Integer = 1 To 28
-                        DataGridView1.Rows(y + 1).Cells(x + 1).Value = setbuf(index)
-                        Form1.grade2(1, y, x) = setbuf(index)
+                        DataGridView1.Rows(y + 1).Cells(x + 1).Value = readstr(index)
+                        Form1.grade2(1, y, x) = readstr(index)
                         index += 1
                     Next
                 Next
             End If
-            If setbuf(index) = "2-2" Then
+            If readstr(index) = "2-2" Then
                 index += 1
                 For x As Integer = 1 To 4
                     For y As Integer = 1 To 28
-                        DataGridView1.Rows(y + 1).Cells(x + 6).Value = setbuf(index)
-                        Form1.grade2(2, y, x) = setbuf(index)
+                        DataGridView1.Rows(y + 1).Cells(x + 6).Value = readstr(index)
+                        Form1.grade2(2, y, x) = readstr(index)
                         index += 1
                     Next
                 Next
             End If
-            If setbuf(index) = "2-3" Then
+            If readstr(index) = "2-3" Then
                 index += 1
                 For x As Integer = 1 To 4
                     For y As Integer = 1 To 28
-                        DataGridView1.Rows(y + 1).Cells(x + 11).Value = setbuf(index)
-                        Form1.grade2(3, y, x) = setbuf(index)
+                        DataGridView1.Rows(y + 1).Cells(x + 11).Value = readstr(index)
+                        Form1.grade2(3, y, x) = readstr(index)
                         index += 1
                     Next
                 Next
             End If
-            If setbuf(index) = "2-4" Then
+            If readstr(index) = "2-4" Then
                 index += 1
                 For x As Integer = 1 To 4
                     For y As Integer = 1 To 28
-                        DataGridView1.Rows(y + 1).Cells(x + 16).Value = setbuf(index)
-                        Form1.grade2(4, y, x) = setbuf(index)
+                        DataGridView1.Rows(y + 1).Cells(x + 16).Value = readstr(index)
+                        Form1.grade2(4, y, x) = readstr(index)
                         index += 1
                     Next
                 Next
             End If
-            If setbuf(index) = "2-5" Then
+            If readstr(index) = "2-5" Then
                 index += 1
                 For x As Integer = 1 To 4
                     For y As Integer = 1 To 28
-                        DataGridView1.Rows(y + 1).Cells(x + 21).Value = setbuf(index)
-                        Form1.grade2(5, y, x) = setbuf(index)
+                        DataGridView1.Rows(y + 1).Cells(x + 21).Value = readstr(index)
+                        Form1.grade2(5, y, x) = readstr(index)
                         index += 1
                     Next
                 Next
             End If
-            If setbuf(index) = "2-6" Then
+            If readstr(index) = "2-6" Then
                 index += 1
                 For x As Integer = 1 To 4
                     For y As Integer = 1 To 28
-                        DataGridView1.Rows(y + 1).Cells(x + 26).Value = setbuf(index)
-                        Form1.grade2(6, y, x) = setbuf(index)
+                        DataGridView1.Rows(y + 1).Cells(x + 26).Value = readstr(index)
+                        Form1.grade2(6, y, x) = readstr(index)
                         index += 1
                     Next
                 Next
             End If
-            If setbuf(index) = "2-7" Then
+            If readstr(index) = "2-7" Then
                 index += 1
                 For x As Integer = 1 To 4
                     For y As Integer = 1 To 28
-                        DataGridView1.Rows(y + 1).Cells(x + 31).Value = setbuf(index)
-                        Form1.grade2(7, y, x) = setbuf(index)
+                        DataGridView1.Rows(y + 1).Cells(x + 31).Value = readstr(index)
+                        Form1.grade2(7, y, x) = readstr(index)
                         index += 1
                     Next
                 Next
             End If
-            If setbuf(index) = "2-8" Then
+            If readstr(index) = "2-8" Then
                 index += 1
                 For x As Integer = 1 To 4
                     For y As Integer = 1 To 28
-                        DataGridView1.Rows(y + 1).Cells(x + 36).Value = setbuf(index)
-                        Form1.grade2(8, y, x) = setbuf(index)
+                        DataGridView1.Rows(y + 1).Cells(x + 36).Value = readstr(index)
+                        Form1.grade2(8, y, x) = readstr(index)
                         index += 1
                     Next
                 Next

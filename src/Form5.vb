@@ -109,7 +109,7 @@ Partial Public Class Form5
     ''' </summary>
     Private Sub Form4_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
         If Form3.Visible = False Then Form3.Show()
-        Form3.Gradewook2()
+        Form3.Gradework2()
         GroupBox1.Hide()
         DataGridView1.AutoSizeColumnsMode = DataGridViewAutoSizeColumnsMode.None
         DataGridView1.AutoSizeRowsMode = DataGridViewAutoSizeRowsMode.None

@@ -120,9 +120,9 @@ Partial Public Class Form6
             Form3.Show()
 
         End If
-        ' Form3 is shown and Gradewook3 runs before Initialization1 reads Form3's text boxes and
+        ' Form3 is shown and Gradework3 runs before Initialization1 reads Form3's text boxes and
         ' snum3.
-        Form3.Gradewook3()
+        Form3.Gradework3()
         GroupBox1.Hide()
         DataGridView1.AutoSizeColumnsMode = DataGridViewAutoSizeColumnsMode.None
         DataGridView1.AutoSizeRowsMode = DataGridViewAutoSizeRowsMode.None

@@ -5,10 +5,10 @@ Public Class Form8
             For j As Integer = 1 To 35
                 Dim c As DataGridViewCell = DataGridView1.Rows(i + 1).Cells(j + 1)
                 c.Value = Form1.cellteachersubject(j, i)
-                If Form1.cellteacherpieses(j, i) > 1 Then
+                If Form1.cellteacherpieces(j, i) > 1 Then
                     c.Style.BackColor = Color.Yellow   '同じコマに2つ以上の授業
                 End If
-                If Form1.cellteacherpiesescolor(j, i) = 3 Then
+                If Form1.cellteacherpiecescolor(j, i) = 3 Then
                     c.Style.ForeColor = Color.Red   '固定の授業
                 End If
                 If Form1.cellabsence(j, i) = "×" Then

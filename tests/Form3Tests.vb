@@ -42,7 +42,7 @@ Public Class Form3Tests
     End Sub
 
     <Fact>
-    Public Sub GradewookCountsSubjectsNotCrossedAndTeachersFromTheTop()
+    Public Sub GradeworkCountsSubjectsNotCrossedAndTeachersFromTheTop()
         Ui.Run(Sub()
                    Ui.Start(Sub()
                                 Fixture.WriteSchool()
