@@ -519,23 +519,23 @@ Partial Public Class Form1
     Public Sub 自動保存()
         '古いAutoBackupがあれば、別ファイルに移し変える
 
-        Dim APB01FolderPath As String = IO.Path.GetFullPath(".\Data\AutoBackup\AutoBackup01.txt")   '呼込ファイルのパスを取得する
-        Dim APB02FolderPath As String = IO.Path.GetFullPath(".\Data\AutoBackup\AutoBackup02.txt")   '呼込ファイルのパスを取得する
+        Dim APB01FilePath As String = IO.Path.GetFullPath(".\Data\AutoBackup\AutoBackup01.txt")   '呼込ファイルのパスを取得する
+        Dim APB02FilePath As String = IO.Path.GetFullPath(".\Data\AutoBackup\AutoBackup02.txt")   '呼込ファイルのパスを取得する
 
         ' The previous AutoBackup01 is copied to 02 before 01 is rewritten, so 02 holds the save
         ' before the latest one. File.Copy raises if the target exists, hence the delete first.
-        If File.Exists(APB02FolderPath) And File.Exists(APB01FolderPath) = True Then
+        If File.Exists(APB02FilePath) And File.Exists(APB01FilePath) = True Then
 
-            Call File.Delete(APB02FolderPath)  ' 02は削除（前回のデータが消去）する。
+            Call File.Delete(APB02FilePath)  ' 02は削除（前回のデータが消去）する。
 
-            Call File.Copy(APB01FolderPath, APB02FolderPath)  '01の内容に更新して02を保存
+            Call File.Copy(APB01FilePath, APB02FilePath)  '01の内容に更新して02を保存
 
         Else
 
             ' On the first rotation only 01 exists. With neither file present, nothing is copied.
-            If File.Exists(APB01FolderPath) = True And File.Exists(APB02FolderPath) = False Then
+            If File.Exists(APB01FilePath) = True And File.Exists(APB02FilePath) = False Then
 
-                Call File.Copy(APB01FolderPath, APB02FolderPath)  '01の内容を02にコピー保存
+                Call File.Copy(APB01FilePath, APB02FilePath)  '01の内容を02にコピー保存
 
             End If
 
@@ -555,7 +555,7 @@ Partial Public Class Form1
             '文字コードを指定する
             '必要に応じてEncoding.GetEncoding(problem)を変更する
             writeFile = New System.IO.StreamWriter(
-               APB01FolderPath, overwrite,
+               APB01FilePath, overwrite,
                 System.Text.Encoding.GetEncoding("utf-8"))
 
             '内容を書き込む
